@@ -1,0 +1,361 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports Microsoft.Win32
+Imports System.Net.Sockets
+Imports System.IO
+Imports System.Threading
+Imports System.Media
+Imports System.Net.Mail
+Imports Scripting
+
+
+Partial Public Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region "Read Setting File"
+
+    ''' <summary>
+    ''' Returns 2 when the header ID names another file type and 1 when the profile file does not
+    ''' exist. Returns -1 when the header ID is missing, before any camera is read, and also after
+    ''' all cameras load. Any runtime error jumps to the handler and returns 0, and cameras read
+    ''' before the error keep their new values.
+    ''' </summary>
+    Private Function ReadCameraSettingFile() As Integer
+        On Error GoTo Errorhandler
+        Dim ErrorNumber As Integer
+        Dim buff As String = ""
+        Dim temp As String
+        Dim mycount As String = ""
+        Dim i, m, j As Integer
+
+        temp = ""
+        i = 0
+        m = 0
+        j = -1
+        ErrorNumber = 0
+        If My.Computer.FileSystem.FileExists(SysInfo.Profile) = True Then
+            buff = My.Computer.FileSystem.ReadAllText(SysInfo.Profile)
+            '==Header==
+            mycount = PetchString(buff, "General", "ID", 1)
+            ' The ID has to read "Camera Setting". Any other value is shown to the user and
+            ' nothing else is loaded.
+            If mycount <> "" Then
+                If Trim(mycount) <> "Camera Setting" Then
+                    MsgBox(Trim(mycount))
+                    ErrorNumber = 2
+                    Return ErrorNumber
+                End If
+            Else
+                Return j
+            End If
+            '=================
+            mycount = PetchString(buff, "General", "TotalCamera", 0)
+            If mycount <> "" Then
+                ' Val returns 0 for non-numeric text, so a bad count skips the camera loop.
+                SysInfo.CamCount = Val(Trim(mycount))
+            Else
+                SysInfo.CamCount = 0
+            End If
+            For i = 0 To SysInfo.CamCount - 1
+                temp = "Camera" & Trim(Str(i))
+                ' Every camera inside the stored count is marked as assigned, whether or not its
+                ' section has any keys.
+                CamInfo(i).IsassIGn = True
+                '==Basic Information on Camera======
+                mycount = PetchString(buff, temp, "RemoteHost", 1)
+                If mycount <> "" Then
+                    CamInfo(i).RemoteHost = Trim(mycount)
+                Else
+                    CamInfo(i).RemoteHost = "192.168.0.30"
+                End If
+
+                mycount = PetchString(buff, temp, "RemotePort", 0)
+                If mycount <> "" Then
+                    CamInfo(i).Port = Val(Trim(mycount))
+                Else
+                    CamInfo(i).Port = 80
+                End If
+
+                mycount = PetchString(buff, temp, "s1", 1)
+                If mycount <> "" Then
+                    CamInfo(i).UserName = Trim(mycount)
+                Else
+                    CamInfo(i).UserName = "admin"
+                End If
+
+                mycount = PetchString(buff, temp, "s2", 1)
+                If mycount <> "" Then
+                    CamInfo(i).Password = Trim(mycount)
+                Else
+                    CamInfo(i).Password = ""
+                End If
+
+                mycount = PetchString(buff, temp, "Name", 1)
+                If mycount <> "" Then
+                    CamInfo(i).Name = Trim(mycount)
+                Else
+                    CamInfo(i).Name = ""
+                End If
+
+                mycount = PetchString(buff, temp, "Location", 1)
+                If mycount <> "" Then
+                    CamInfo(i).Location = Trim(mycount)
+                Else
+                    CamInfo(i).Location = ""
+                End If
+
+                mycount = PetchString(buff, temp, "MacAddress", 1)
+                If mycount <> "" Then
+                    CamInfo(i).MacAddress = Trim(mycount)
+                Else
+                    CamInfo(i).MacAddress = ""
+                End If
+
+                '==============================================
+                '==Alarm==
+                mycount = PetchString(buff, temp, "Alarm", 2)
+                If mycount <> "" Then
+                    ' Option Strict is off, so this string converts to Boolean on assignment. Text
+                    ' other than a Boolean literal raises an error, which ends the load with 0.
+                    CamInfo(i).Alarm = Trim(mycount)
+                Else
+                    CamInfo(i).Alarm = False
+                End If
+                mycount = PetchString(buff, temp, "AlarmType", 0)
+                If mycount <> "" Then
+                    CamInfo(i).AlarmType = Val(Trim(mycount))
+                Else
+                    CamInfo(i).AlarmType = 0
+                End If
+                mycount = PetchString(buff, temp, "MusicFile", 1)
+                If mycount <> "" Then
+                    CamInfo(i).MusicFile = Trim(mycount)
+                Else
+                    CamInfo(i).MusicFile = ""
+                End If
+                mycount = PetchString(buff, temp, "SendMail", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SendMail = Trim(mycount)
+                Else
+                    CamInfo(i).SendMail = False
+                End If
+
+                mycount = PetchString(buff, temp, "TriggerOut", 2)
+                If mycount <> "" Then
+                    CamInfo(i).TriggerOut = Trim(mycount)
+                Else
+                    CamInfo(i).TriggerOut = False
+                End If
+                mycount = PetchString(buff, temp, "TriggerOutInterval", 0)
+                If mycount <> "" Then
+                    ' The string converts implicitly here too, so a non-numeric value ends the
+                    ' load through the error handler.
+                    CamInfo(i).TriggerOutInterval = Trim(mycount)
+                Else
+                    CamInfo(i).TriggerOutInterval = 19
+                End If
+                Dim myinterval As Integer
+                ' The stored value counts whole seconds minus one. For example, the default 19
+                ' gives (19 + 1) * 1000 = 20000 ms, and 0 gives 1000 ms.
+                myinterval = (CamInfo(i).TriggerOutInterval + 1) * 1000
+                ' Only cameras 0 to 15 have a trigger-out timer, so higher indexes get no interval
+                ' set.
+                Select Case i
+                    Case 0
+                        tmrTrigOut0.Interval = myinterval
+                    Case 1
+                        tmrTrigOut1.Interval = myinterval
+                    Case 2
+                        tmrTrigOut2.Interval = myinterval
+                    Case 3
+                        tmrTrigOut3.Interval = myinterval
+                    Case 4
+                        tmrTrigOut4.Interval = myinterval
+                    Case 5
+                        tmrTrigOut5.Interval = myinterval
+                    Case 6
+                        tmrTrigOut6.Interval = myinterval
+                    Case 7
+                        tmrTrigOut7.Interval = myinterval
+                    Case 8
+                        tmrTrigOut8.Interval = myinterval
+                    Case 9
+                        tmrTrigOut9.Interval = myinterval
+                    Case 10
+                        tmrTrigOut10.Interval = myinterval
+                    Case 11
+                        tmrTrigOut11.Interval = myinterval
+                    Case 12
+                        tmrTrigOut12.Interval = myinterval
+                    Case 13
+                        tmrTrigOut13.Interval = myinterval
+                    Case 14
+                        tmrTrigOut14.Interval = myinterval
+                    Case 15
+                        tmrTrigOut15.Interval = myinterval
+                End Select
+
+                '==============================
+                '==Recording==================
+                mycount = PetchString(buff, temp, "MotionRecording", 2)
+                If mycount <> "" Then
+                    CamInfo(i).MotionRecording = Trim(mycount)
+                Else
+                    CamInfo(i).MotionRecording = False
+                End If
+                mycount = PetchString(buff, temp, "MotionTriggerOut", 2)
+                If mycount <> "" Then
+                    CamInfo(i).MotionTriggerOut = Trim(mycount)
+                Else
+                    CamInfo(i).MotionTriggerOut = False
+                End If
+                mycount = PetchString(buff, temp, "EnableRecycle", 2)
+                If mycount <> "" Then
+                    CamInfo(i).EnableRecycle = Trim(mycount)
+                Else
+                    CamInfo(i).EnableRecycle = False
+                End If
+                '==============================
+                mycount = PetchString(buff, temp, "SupportMPEG4", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportMPEG4 = Trim(mycount)
+                Else
+                    CamInfo(i).SupportMPEG4 = False
+                End If
+
+                mycount = PetchString(buff, temp, "SupportMJPEG", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportMJPEG = Trim(mycount)
+                Else
+                    CamInfo(i).SupportMJPEG = False
+                End If
+
+                mycount = PetchString(buff, temp, "SupportListen", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportListen = Trim(mycount)
+                Else
+                    CamInfo(i).SupportListen = False
+                End If
+
+                mycount = PetchString(buff, temp, "SupportTalk", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportTalk = Trim(mycount)
+                Else
+                    CamInfo(i).SupportTalk = False
+                End If
+
+                mycount = PetchString(buff, temp, "SupportPT", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportPT = Trim(mycount)
+                Else
+                    CamInfo(i).SupportPT = False
+                End If
+
+                ' This key must be read after SupportPT because a true RS485 flag overrides the
+                ' SupportPT value read above.
+                mycount = PetchString(buff, temp, "SupportRS485", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportRS485 = Trim(mycount)
+                    If CamInfo(i).SupportRS485 Then
+                        CamInfo(i).SupportPT = False
+                    End If
+                Else
+                    CamInfo(i).SupportRS485 = False
+                End If
+                mycount = PetchString(buff, temp, "SupportMotion", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportMotion = Trim(mycount)
+                Else
+                    CamInfo(i).SupportMotion = False
+                End If
+
+                mycount = PetchString(buff, temp, "SupportTriggerOut", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportTriggerOut = Trim(mycount)
+                Else
+                    CamInfo(i).SupportTriggerOut = False
+                End If
+                mycount = PetchString(buff, temp, "SupportTriggerIn", 2)
+                If mycount <> "" Then
+                    CamInfo(i).SupportTriggerIn = Trim(mycount)
+                Else
+                    CamInfo(i).SupportTriggerIn = False
+                End If
+                mycount = PetchString(buff, temp, "Audio", 2)
+                If mycount <> "" Then
+                    ' The audio device is checked only on Cam(0), and that result applies to every
+                    ' camera. Without it the stored flag is ignored and audio stays off.
+                    If Cam(0).AudioDevice = True Then
+                        CamInfo(i).Audio = Trim(mycount)
+                    Else
+                        CamInfo(i).Audio = False
+                    End If
+                    ' Keeps the control's audio state equal to the loaded setting.
+                    Cam(i).Audio = CamInfo(i).Audio
+                Else
+                    CamInfo(i).Audio = False
+                    Cam(i).Audio = False
+                End If
+                mycount = PetchString(buff, temp, "TotalDatesSch", 0)
+                If mycount <> "" Then
+                    m_iTotalDatesSch(i) = Val(Trim(mycount))
+                Else
+                    m_iTotalDatesSch(i) = 0
+                End If
+                ' Each camera owns five date-schedule slots starting at 5 * i, so camera 2's first
+                ' slot is index 10. A count above 5 writes into the next camera's slots.
+                For m = 0 To m_iTotalDatesSch(i) - 1
+                    mycount = PetchString(buff, temp, "DatesSchStart" + Trim(m.ToString), 1)
+                    If mycount <> "" Then
+                        m_dStartDate(m + 5 * i) = Trim(mycount)
+                    Else
+                        ' A missing start or stop date becomes the current time, which gives an
+                        ' empty range.
+                        m_dStartDate(m + 5 * i) = Now
+                    End If
+                    mycount = PetchString(buff, temp, "DatesSchStop" + Trim(m.ToString), 1)
+                    If mycount <> "" Then
+                        m_dStopDate(m + 5 * i) = Trim(mycount)
+                    Else
+                        m_dStopDate(m + 5 * i) = Now
+                    End If
+                Next
+                ' 336 flags per camera, which is 48 per day times 7 days. Camera i starts at 336 *
+                ' i, so camera 1 uses 336 to 671.
+                For m = 0 To 335
+                    mycount = PetchString(buff, temp, "DaysEnable" + Trim(m.ToString), 2)
+                    If mycount <> "" Then
+                        m_bDaysSch(m + 48 * i * 7) = Trim(mycount)
+                    Else
+                        m_bDaysSch(m + 48 * i * 7) = False
+                    End If
+                Next
+
+                ' Runtime state is cleared so that no recording, mail, listen or talk session
+                ' carries over from a load. LastSendMailTime is set to now, so the mail-time
+                ' comparison starts at load time.
+                CamInfo(i).IsMotionRecord = False
+                CamInfo(i).IsRecord = False
+                CamInfo(i).IsScheduleRecord = False
+                CamInfo(i).IsSendMail = False
+                CamInfo(i).LastSendMailTime = Now
+                CamInfo(i).IsListen = False
+                CamInfo(i).IsTalk = False
+                ' Camera number and index both equal the array position, which keeps lookups by i
+                ' valid.
+                m_iCamNo(i) = i
+                CamInfo(i).Index = i
+
+            Next i
+        Else
+            Return 1
+        End If
+
+
+        Return j
+ErrorHandler:
+        Return 0
+    End Function
+
+#End Region
+End Class

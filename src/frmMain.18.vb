@@ -1,0 +1,199 @@
+Imports UV.Stamp
+Imports System.IO
+Imports System.Data.SqlClient
+Imports System.Collections.Generic
+Imports System.Timers
+Imports System.Threading
+Imports System.Runtime.InteropServices
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region "Control Event Handling"
+#Disable Warning BC42105 ' Function doesn't return a value on all code paths
+#Disable Warning BC42105 ' Function doesn't return a value on all code paths
+
+    Private Sub cmdAllSnapshot_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAllSnapshot.Click
+        ' And does not short-circuit, so CamInfo(SysInfo.ActiveCam) is read even when CamCount is
+        ' 0. ActiveCam must always be a valid index.
+        If Not SysInfo.SettingMode And Not SysInfo.LockMode And SysInfo.CamCount > 0 _
+        And CamInfo(SysInfo.ActiveCam).IsAssign Then
+            Dim i As Integer
+            Dim SnapshotFilePath As String
+            Dim ImagoTempChar As String
+            Dim ImagoPath As String
+            Dim ImagoPathTemp As String
+            ' RecordPath must not be empty, because Substring(Length - 1) throws on an empty
+            ' string.
+            ImagoTempChar = SysInfo.RecordPath.Substring(SysInfo.RecordPath.Length - 1)
+            If ImagoTempChar <> "\" Then
+                ImagoTempChar = SysInfo.RecordPath & "\"
+            Else
+                ImagoTempChar = SysInfo.RecordPath
+            End If
+
+            ' This drops the trailing separator that was just ensured, so "D:\Rec" and "D:\Rec\"
+            ' both give "D:\Rec".
+            ImagoPath = Mid(ImagoTempChar, 1, ImagoTempChar.Length - 1)
+            If My.Computer.FileSystem.DirectoryExists(ImagoPath) Then
+                My.Computer.FileSystem.CreateDirectory(ImagoPath)
+            End If
+
+            ' This always walks slots 0 to 15 whatever CamCount says, so Cam and CamInfo need at
+            ' least 16 entries.
+            For i = 0 To 15
+                If CamInfo(i).IsAssign Then
+
+                    ' Each camera gets its own folder named
+                    ' "<RemoteHost>_<RemotePort>\SnapshotFile" under ImagoPath.
+                    SnapshotFilePath = ImagoPath & "\" & Cam(i).RemoteHost & "_" & Cam(i).RemotePort.ToString _
+                    & "\SnapshotFile"
+                    If Not My.Computer.FileSystem.DirectoryExists(SnapshotFilePath) Then
+                        My.Computer.FileSystem.CreateDirectory(SnapshotFilePath)
+                    End If
+                    Cam(i).SnapShot(SnapshotFilePath)
+                End If
+
+            Next i
+
+        End If
+  
+    End Sub
+
+    ''' <summary>
+    ''' Image states used here are 0 normal, 1 hover, 3 pressed and 4 disabled. The disabled test is
+    ''' the click guard without the IsAssign check.
+    ''' </summary>
+    Private Sub cmdAllSnapshot_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdAllSnapshot.MouseDown
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+            HandleBtnBitmap(cmdAllSnapshot, 4)
+        Else
+            HandleBtnBitmap(cmdAllSnapshot, 3)
+        End If
+    End Sub
+
+    Private Sub cmdAllSnapshot_MouseHover(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAllSnapshot.MouseHover
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+
+            HandleBtnBitmap(cmdAllSnapshot, 4)
+        Else
+            HandleBtnBitmap(cmdAllSnapshot, 1)
+        End If
+    End Sub
+
+    Private Sub cmdAllSnapshot_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAllSnapshot.MouseLeave
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+
+            HandleBtnBitmap(cmdAllSnapshot, 4)
+        Else
+            HandleBtnBitmap(cmdAllSnapshot, 0)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The pointer is still over the button on release, so it goes back to hover, not normal.
+    ''' </summary>
+    Private Sub cmdAllSnapshot_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdAllSnapshot.MouseUp
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+            HandleBtnBitmap(cmdAllSnapshot, 4)
+        Else
+            HandleBtnBitmap(cmdAllSnapshot, 1)
+        End If
+    End Sub
+    ''' <summary>
+    ''' This is a Windows Forms timer, so the handler runs on the UI thread. The second repaint pass
+    ''' comes after the pause.
+    ''' </summary>
+    Private Sub tmrUIRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrUIRefresh.Tick
+        panelLogo.Refresh()
+        panelControl.Refresh()
+        panellViewSelection.Refresh()
+        panelCamera.Refresh()
+        panelSystem.Refresh()
+        panelPT.Refresh()
+        Sleep(2000)
+        panelLogo.Refresh()
+        panelControl.Refresh()
+        panellViewSelection.Refresh()
+        panelCamera.Refresh()
+        panelSystem.Refresh()
+        panelPT.Refresh()
+        ' Disabling here makes each Enabled = True give exactly one double repaint.
+        tmrUIRefresh.Enabled = False
+    End Sub
+
+#End Region
+
+
+#Region "Zoom"
+    Private Sub cmdZOOM_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdZOOM.Click
+    End Sub
+
+    Private Sub cmdZOOM_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdZOOM.MouseDown
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+            HandleBtnBitmap(cmdZOOM, 4)
+        Else
+            HandleBtnBitmap(cmdZOOM, 3)
+        End If
+    End Sub
+
+    Private Sub cmdZOOM_MouseHover(ByVal sender As Object, ByVal e As EventArgs) Handles cmdZOOM.MouseHover
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+            HandleBtnBitmap(cmdZOOM, 4)
+        Else
+            HandleBtnBitmap(cmdZOOM, 1)
+        End If
+    End Sub
+
+    Private Sub cmdZOOM_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles cmdZOOM.MouseLeave
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+            HandleBtnBitmap(cmdZOOM, 4)
+        Else
+            HandleBtnBitmap(cmdZOOM, 0)
+        End If
+    End Sub
+
+    Private Sub cmdZOOM_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdZOOM.MouseUp
+        If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
+            HandleBtnBitmap(cmdZOOM, 4)
+        Else
+            HandleBtnBitmap(cmdZOOM, 1)
+        End If
+    End Sub
+
+#Enable Warning BC42105 ' Function doesn't return a value on all code paths
+#Enable Warning BC42105 ' Function doesn't return a value on all code paths
+
+#End Region
+
+    Public Sub RefreshCamRS485Status(ByVal iCam As Integer)
+        Dim CamPT As String
+        Dim TempList() As String
+        Dim templine As String
+        Dim i As Integer
+        Dim i1 As Integer
+        CamPT = Cam(iCam).GetCGICmd("/cgi/admin/param.cgi?action=list&group=RS485")
+
+        ' vbCrLf is converted to a Char, which keeps only vbCr. Lines therefore keep a leading LF,
+        ' and Contains still matches.
+        TempList = CamPT.Split(vbCrLf)
+        i1 = TempList.Length
+        ' An empty reply or one with no ENABLE= line leaves SupportPT False.
+        CamInfo(iCam).SupportPT = False
+        For i = 0 To i1 - 1
+            templine = TempList(i)
+            templine = templine.ToUpper
+            ' The first line containing ENABLE= decides. Any value other than NO counts as
+            ' enabled, in any letter case.
+            If templine.Contains("ENABLE=") Then
+                If templine.Contains("ENABLE=NO") Then
+                    CamInfo(iCam).SupportPT = False
+                Else
+                    CamInfo(iCam).SupportPT = True
+                End If
+                Exit For
+            End If
+        Next i
+    End Sub
+
+End Class

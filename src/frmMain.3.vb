@@ -1,0 +1,6 @@
+Imports AxACTIVESKINLib
+Imports AxSEARCHDEVICELib
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,65 @@
+Option Strict Off
+Option Explicit On
+Imports VB = Microsoft.VisualBasic
+Imports Microsoft.Win32
+Module modAPI
+	
+	''' <summary>
+	''' The "A" aliases take ANSI strings, so each .NET string is converted to the system ANSI code
+	''' page, and characters outside that code page do not pass through unchanged.
+	''' </summary>
+	Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+
+    ''' <summary>
+    ''' lpReturnedString must already hold nSize characters of space, because the function writes
+    ''' into that buffer and returns the count it copied.
+    ''' </summary>
+    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+
+    Public Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As Rect) As Integer
+
+	''' <summary>
+	''' Four 32-bit fields in RECT order; GetWindowRect and MONERRSTRUCT depend on this exact
+	''' layout.
+	''' </summary>
+	Public Structure Rect
+		Dim left As Integer
+		Dim top As Integer
+		Dim right As Integer
+		Dim bottom As Integer
+	End Structure
+
+	Public Declare Function MonitorFromWindow Lib "user32" (ByVal hwnd As Integer, ByVal dwFlags As Integer) As Integer
+
+    ''' <summary>
+    ''' Set cbSize to the structure's size before calling, or GetMonitorInfo fails.
+    ''' </summary>
+    Public Declare Function GetMonitorInfo Lib "user32" Alias "GetMonitorInfoA" (ByVal hMonitor As Integer, ByRef lpmi As MONERRSTRUCT) As Boolean
+
+	''' <summary>
+	''' A window lying off every screen still maps to the closest monitor.
+	''' </summary>
+	Public Const MONITOR_DEFAULTTONEAREST As Integer = &H2
+	Public Structure MONERRSTRUCT
+		Dim cbSize As Integer
+		Dim rcMonitor As Rect
+		Dim rcWork As Rect
+		Dim dwFlags As Integer
+	End Structure
+
+
+	Public Declare Sub OutputDebugString Lib "kernel32" Alias "OutputDebugStringA" (ByVal lpOutputString As String)
+	
+	''' <summary>
+	''' Blocks the calling thread, so on the UI thread the form stops repainting for that time.
+	''' </summary>
+	Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+
+	''' <summary>
+	''' lpstrReturnString must be sized in advance to uReturnLength characters.
+	''' </summary>
+	Public Declare Function mciSendString Lib "winmm.dll" Alias "mciSendStringA" (ByVal lpstrCommand As String, ByVal lpstrReturnString As String, ByVal uReturnLength As Integer, ByVal hwndCallback As Integer) As Integer
+
+	Public Declare Function GetShortPathName Lib "kernel32" Alias "GetShortPathNameA" (ByVal lpszLongPath As String, ByVal lpszShortPath As String, ByVal cchBuffer As Integer) As Integer
+	
+End Module
