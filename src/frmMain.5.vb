@@ -633,7 +633,7 @@ Partial Public Class frmMain
                 ' advances ScanIndex.
                 SysInfo.ScanIndex = 0
                 SysInfo.ActiveCam = 0
-                Call ViewMode0(m_iCamNo(SysInfo.ScanIndex))
+                Call ViewLayout(m_iCamNo(SysInfo.ScanIndex), 1)
 
                 tmrScan.Enabled = True
                 PutActiveBorder(0)

@@ -422,26 +422,8 @@ Partial Public Class frmMain
                     If SysInfo.CamCount > 0 Then
                         For I = 0 To SysInfo.CamCount - 1
 
-                            lvAllCameraStatus.Items.Add(CamInfo(m_iCamNo(I)).RemoteHost)
-                            lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(CamInfo(I).Name)
+                            ListCamera(I)
 
-                            ' The number of sub-items depends on OEM_MODEL. "Hawking" drops the
-                            ' location column and "NC Monitor JP" drops the last status column.
-                            If OEM_MODEL <> "Hawking" Then
-                                lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(CamInfo(I).Location)
-                            End If
-
-                            lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(m_sStatusString(1))
-                            lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add("")
-                            lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add("")
-                            lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add("")
-                            If OEM_MODEL <> "NC Monitor JP" Then
-                                lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(m_sStatusString(8))
-                            End If
-
-                            lvCamList.Items.Add(CamInfo(m_iCamNo(I)).RemoteHost)
-                            lvCamList.Items(lvCamList.Items.Count - 1).SubItems.Add(CamInfo(m_iCamNo(I)).Name)
-                            lvCamList.Items(lvCamList.Items.Count - 1).SubItems.Add(CamInfo(m_iCamNo(I)).MacAddress)
 
                             ' Each camera gets its connection settings and starts playing in turn,
                             ' with 100 ms between cameras.

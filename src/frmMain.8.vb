@@ -428,7 +428,7 @@ Partial Public Class frmMain
 		If SysInfo.FullScreenMode Then
             frmFullScreen.ViewMode0(m_iCamNo(SysInfo.ScanIndex))
         Else
-            ViewMode0(m_iCamNo(SysInfo.ScanIndex))
+            ViewLayout(m_iCamNo(SysInfo.ScanIndex), 1)
             ' The row is picked by ActiveCam, which here equals ScanIndex, a list position.
             lvAllCameraStatus.Items.Item(SysInfo.ActiveCam).Selected = True
 		End If

@@ -29,12 +29,31 @@ Module modAPI
 		Dim bottom As Integer
 	End Structure
 
-	Public Declare Function MonitorFromWindow Lib "user32" (ByVal hwnd As Integer, ByVal dwFlags As Integer) As Integer
+	''' <summary>
+	''' The monitor that holds the window, numbered from 1 in Screen.AllScreens order; a window off
+	''' every screen gets the nearest one.
+	''' </summary>
+	Public Function MonitorFromWindow(ByVal hwnd As Integer, ByVal dwFlags As Integer) As Integer
+		Return Array.IndexOf(Screen.AllScreens, Screen.FromHandle(New IntPtr(hwnd))) + 1
+	End Function
 
     ''' <summary>
     ''' Set cbSize to the structure's size before calling, or GetMonitorInfo fails.
     ''' </summary>
-    Public Declare Function GetMonitorInfo Lib "user32" Alias "GetMonitorInfoA" (ByVal hMonitor As Integer, ByRef lpmi As MONERRSTRUCT) As Boolean
+    Public Function GetMonitorInfo(ByVal hMonitor As Integer, ByRef lpmi As MONERRSTRUCT) As Boolean
+        If hMonitor < 1 Or hMonitor > Screen.AllScreens.Length Then Return False
+        Dim rcBounds As Rectangle = Screen.AllScreens(hMonitor - 1).Bounds
+        Dim rcWork As Rectangle = Screen.AllScreens(hMonitor - 1).WorkingArea
+        lpmi.rcMonitor.left = rcBounds.Left
+        lpmi.rcMonitor.top = rcBounds.Top
+        lpmi.rcMonitor.right = rcBounds.Right
+        lpmi.rcMonitor.bottom = rcBounds.Bottom
+        lpmi.rcWork.left = rcWork.Left
+        lpmi.rcWork.top = rcWork.Top
+        lpmi.rcWork.right = rcWork.Right
+        lpmi.rcWork.bottom = rcWork.Bottom
+        Return True
+    End Function
 
 	''' <summary>
 	''' A window lying off every screen still maps to the closest monitor.
@@ -48,12 +67,16 @@ Module modAPI
 	End Structure
 
 
-	Public Declare Sub OutputDebugString Lib "kernel32" Alias "OutputDebugStringA" (ByVal lpOutputString As String)
+	Public Sub OutputDebugString(ByVal lpOutputString As String)
+		Trace.WriteLine(lpOutputString)
+	End Sub
 	
 	''' <summary>
 	''' Blocks the calling thread, so on the UI thread the form stops repainting for that time.
 	''' </summary>
-	Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
+	Public Sub Sleep(ByVal dwMilliseconds As Integer)
+		System.Threading.Thread.Sleep(dwMilliseconds)
+	End Sub
 
 	''' <summary>
 	''' lpstrReturnString must be sized in advance to uReturnLength characters.

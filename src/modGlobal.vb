@@ -45,6 +45,7 @@ Module modGlobal
     Public m_sMessage(30) As String
 
     Public m_sCameraString As String
+    Public m_Language As Boolean
 
     Public OEM_MODEL As String = GENERAL_OEM_MODEL
 	Public m_iFrmBackColor As Integer

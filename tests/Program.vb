@@ -1,0 +1,103 @@
+Imports System.Reflection
+Imports System.Threading
+Imports Camera
+
+''' <summary>
+''' Starts the program's main window as the program does (the default frmMain instance), clicks its
+''' controls, pumps its messages and answers its dialogs, and runs camera stand-ins.
+''' </summary>
+Public Module Program
+    Public ReadOnly AppDir As String = UV.My.MyProject.Application.Info.DirectoryPath
+
+    ''' <summary>A new main window on the given System.ini and Camera.ini lines; Load and Shown run.</summary>
+    Public Function StartMain(Optional ByVal systemIni As String = "", Optional ByVal cameraIni As String = Nothing) As frmMain
+        StopMain()
+        Dim record As String = Path.Combine(Path.GetTempPath(), "uvtest-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(record)
+        File.WriteAllText(Path.Combine(AppDir, "System.ini"), "[System]" & vbCrLf & PasteString("RecordPath", 1, record) & PasteString("Profile", 1, Path.Combine(record, "Camera.ini")) & systemIni)
+        If cameraIni IsNot Nothing Then File.WriteAllText(Path.Combine(record, "Camera.ini"), cameraIni)
+        Dim main As frmMain = UV.My.MyProject.Forms.frmMain
+        main.Show()
+        Pump(300)
+        Return main
+    End Function
+
+    ''' <summary>Closes the main window and clears the program's shared state.</summary>
+    Public Sub StopMain()
+        If UV.My.MyProject.Forms.m_frmMain IsNot Nothing Then
+            For i As Integer = 0 To 15
+                UV.My.MyProject.Forms.m_frmMain.Cam(i).Stop()
+            Next
+            UV.My.MyProject.Forms.frmMain = Nothing
+        End If
+        SysInfo = New stSysInfo()
+        ReDim CamInfo(15)
+        ReDim m_bDaysSch(MAX_NUMBER_OF_DAYS * 7 * MAX_NUMBER_OF_CAMERAS - 1)
+        ReDim m_iTotalDatesSch(15)
+    End Sub
+
+    ''' <summary>Runs the window's messages for ms milliseconds, or until done is true.</summary>
+    Public Function Pump(ByVal ms As Integer, Optional ByVal done As Func(Of Boolean) = Nothing) As Boolean
+        Dim until As Date = Date.Now.AddMilliseconds(ms)
+        While Date.Now < until
+            Application.DoEvents()
+            If done IsNot Nothing AndAlso done() Then Return True
+            Thread.Sleep(10)
+        End While
+        Return done IsNot Nothing AndAlso done()
+    End Function
+
+    ''' <summary>A click on the control, as the user's mouse gives it.</summary>
+    Public Sub Click(ByVal target As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Calls answer with each modal window (dialog or message box) that opens while action
+    ''' runs; answer closes it. Returns the texts of the message boxes.</summary>
+    Public Function Answering(ByVal action As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim watcher As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler watcher.Tick,
+            Sub()
+                For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If open.Modal AndAlso open.Visible Then
+                        If open.GetType().Name = "MessageBoxForm" Then
+                            seen.Add(CStr(open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(open)))
+                            open.Close()
+                        ElseIf answer IsNot Nothing Then
+                            answer(open)
+                        End If
+                    End If
+                Next
+            End Sub
+        watcher.Start()
+        Try
+            action()
+        Finally
+            watcher.Stop()
+            watcher.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private m_NextPort As Integer = 8000 + (Process.GetCurrentProcess().Id Mod 50) * 2
+
+    ''' <summary>A camera stand-in on a free port of the device search's range.</summary>
+    Public Function StartCamera(ByVal name As String, Optional ByVal password As String = "admin") As CameraServer
+        Dim camera As New CameraServer With {.Port = m_NextPort, .Name = name, .Password = password, .Location = name & " room", .MacAddress = "00:0E:53:00:00:" & (m_NextPort Mod 100).ToString("00")}
+        m_NextPort += 1
+        camera.Start()
+        Return camera
+    End Function
+
+    ''' <summary>The Camera.ini lines of the given cameras, as WriteCameraSettingFile writes them.</summary>
+    Public Function Profile(ByVal ParamArray cameras As CameraServer()) As String
+        Dim ini As String = "[General]" & vbCrLf & PasteString("ID", 1, "Camera Setting") & PasteString("TotalCamera", 0, cameras.Length.ToString())
+        For i As Integer = 0 To cameras.Length - 1
+            ini &= "[Camera" & i.ToString() & "]" & vbCrLf & PasteString("RemoteHost", 1, "127.0.0.1") & PasteString("RemotePort", 0, cameras(i).Port.ToString()) &
+                PasteString("Name", 1, cameras(i).Name) & PasteString("s1", 1, "admin") & PasteString("s2", 1, cameras(i).Password) &
+                PasteString("SupportPT", 2, "True") & PasteString("SupportTriggerOut", 2, "True") & PasteString("SupportTriggerIn", 2, "True")
+        Next
+        Return ini
+    End Function
+End Module

@@ -1,0 +1,19 @@
+
+Public Class StartTests
+    <Fact>
+    Public Sub LoadReadsSettingsAndProfileAndShowsTheCameras()
+        Dim camera = StartCamera("Hall")
+        Try
+            Dim main = StartMain(PasteString("ScanDelay", 0, "7") & PasteString("AdminID", 1, "boss"), Profile(camera))
+            Assert.Equal(7, SysInfo.ScanDelay)
+            Assert.Equal("boss", SysInfo.AdminID)
+            Assert.Equal(1, SysInfo.CamCount)
+            Assert.Equal("Hall", main.lvAllCameraStatus.Items(0).SubItems(1).Text)
+            Assert.True(main.tvSetting.Nodes.Count > 0)
+            Assert.True(Pump(5000, Function() main.lvAllCameraStatus.Items(0).SubItems(3).Text = "On-Link"))
+        Finally
+            StopMain()
+            camera.Stop()
+        End Try
+    End Sub
+End Class
