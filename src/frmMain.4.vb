@@ -428,14 +428,15 @@ Partial Public Class frmMain
             If (CamInfo(i).IsAssign = False) Then
                 ' The new camera goes at list position lvCamList.Items.Count. If m_iCamNo does not
                 ' already map that position to slot i, it is remapped, and the slot it pointed to
-                ' is moved into position 15 so it stays in the table.
+                ' is moved into the position slot i had, so every slot stays in the table once.
                 CurLenIndex1 = lvCamList.Items.Count
                 CurCamNo = m_iCamNo(CurLenIndex1)
                 If CurCamNo <> i Then
                     CurLenIndex2 = CamInfo(i).Index
                     m_iCamNo(CurLenIndex1) = i
                     CamInfo(i).Index = CurLenIndex1
-                    m_iCamNo(15) = CurCamNo
+                    m_iCamNo(CurLenIndex2) = CurCamNo
+                    CamInfo(CurCamNo).Index = CurLenIndex2
                 End If
                 SysInfo.CamCount = SysInfo.CamCount + 1
                 Cam(i).TimeOut = 10

@@ -349,7 +349,8 @@ Module modFunction
                 End If
                 index = index + 1
             Next lngLoop
-            strOut = System.Text.Encoding.UTF8.GetString(UniCodeBuffer)
+            ' Only the bytes filled above are read, so no trailing NUL follows the text.
+            strOut = System.Text.Encoding.UTF8.GetString(UniCodeBuffer, 0, index - 1)
             TextEncode = strOut
         Else
             TextEncode = ""

@@ -79,7 +79,7 @@ Namespace AxSEARCHDEVICELib
 
         Public Sub Beep()
             Console.Beep()
-            Trace.WriteLine("SearchDev: beep")
+            Console.WriteLine("SearchDev: beep")
         End Sub
 
         ''' <summary>Hands the URL to the desktop's opener: -1 when it started, 0 when it could not.</summary>
@@ -92,7 +92,7 @@ Namespace AxSEARCHDEVICELib
         End Sub
 
         Private Function Open(ByVal target As String) As Integer
-            Trace.WriteLine("SearchDev: open " & target)
+            Console.WriteLine("SearchDev: open " & target)
             Try
                 Process.Start(New ProcessStartInfo("xdg-open", """" & target & """") With {.UseShellExecute = False})
                 Return -1
@@ -103,12 +103,12 @@ Namespace AxSEARCHDEVICELib
 
         Public Sub PlayMusicFile(ByVal file As String)
             StopMusic()
-            Trace.WriteLine("SearchDev: play " & file)
+            Console.WriteLine("SearchDev: play " & file)
             Try
                 m_Player = New SoundPlayer(file)
                 m_Player.Play()
             Catch ex As Exception
-                Trace.WriteLine("SearchDev: " & ex.Message)
+                Console.WriteLine("SearchDev: " & ex.Message)
             End Try
         End Sub
 

@@ -325,7 +325,7 @@ Namespace AxULVIEWACTIVEXLib
                             client.Send(mail)
                         End Using
                     Catch ex As Exception
-                        Trace.WriteLine("SendEMail: " & ex.Message)
+                        Console.WriteLine("SendEMail: " & ex.Message)
                     End Try
                     RaiseCameraEvent(3, 0)
                 End Sub) With {.IsBackground = True}

@@ -57,6 +57,7 @@ Public Module Program
     Public Function Answering(ByVal action As Action, Optional ByVal answer As Action(Of Form) = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim watcher As New Windows.Forms.Timer With {.Interval = 200}
+        Dim busy As Boolean
         AddHandler watcher.Tick,
             Sub()
                 For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
@@ -64,8 +65,19 @@ Public Module Program
                         If open.GetType().Name = "MessageBoxForm" Then
                             seen.Add(CStr(open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(open)))
                             open.Close()
-                        ElseIf answer IsNot Nothing Then
-                            answer(open)
+                        ElseIf answer IsNot Nothing AndAlso Not busy Then
+                            ' Answered after this tick, so that a message box the answer opens
+                            ' meets the next tick.
+                            busy = True
+                            Dim dialog As Form = open
+                            dialog.BeginInvoke(New Action(
+                                Sub()
+                                    Try
+                                        answer(dialog)
+                                    Finally
+                                        busy = False
+                                    End Try
+                                End Sub))
                         End If
                     End If
                 Next
