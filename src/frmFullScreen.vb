@@ -48,6 +48,9 @@ Public Class frmFullScreen
                 ' Windows picks.
                 Me.WindowState = FormWindowState.Maximized
             End If
+            ' The views are laid out again for the size the window now has; the activation can
+            ' come after cmdViewModeFull has laid them out.
+            ChangeViewMode(SysInfo.ViewMode)
         End If
     End Sub
     Private Sub frmFullScreen_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

@@ -354,9 +354,10 @@ Namespace AxULVIEWACTIVEXLib
             Post(Sub() RaiseEvent CameraEvent(Me, New _IULVEvents_CameraEventEvent(p1, p2)))
         End Sub
 
+        ''' <summary>Runs action on the UI thread unless the control is gone by then.</summary>
         Private Sub Post(ByVal action As Action)
             Try
-                m_Marshal.BeginInvoke(action)
+                m_Marshal.BeginInvoke(New Action(Sub() If Not IsDisposed Then action()))
             Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is ObjectDisposedException
             End Try
         End Sub
@@ -364,6 +365,7 @@ Namespace AxULVIEWACTIVEXLib
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             If disposing Then
                 [Stop]()
+                m_Marshal.Dispose()
                 SyncLock m_Lock
                     If m_Record IsNot Nothing Then m_Record.Close()
                     If m_MotionRecord IsNot Nothing Then m_MotionRecord.Close()

@@ -104,7 +104,7 @@ Public Class CameraListTests
             main.Show()
             Assert.Equal(1, SysInfo.CamCount)
             Assert.Equal("Right", main.lvCamList.Items(0).SubItems(1).Text)
-            Assert.True(Pump(5000, Function() main.lvAllCameraStatus.Items(0).SubItems(3).Text = "On-Link"))
+            Assert.True(Pump(5000, Function() main.vpCam0.BackgroundImage IsNot Nothing))
         Finally
             StopMain()
             For Each server In cameras

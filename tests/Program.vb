@@ -9,6 +9,11 @@ Imports Camera
 Public Module Program
     Public ReadOnly AppDir As String = UV.My.MyProject.Application.Info.DirectoryPath
 
+    Sub New()
+        ' An error in an event handler fails the test instead of waiting in an error dialog.
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
+    End Sub
+
     ''' <summary>A new main window on the given System.ini and Camera.ini lines; Load and Shown run.</summary>
     Public Function StartMain(Optional ByVal systemIni As String = "", Optional ByVal cameraIni As String = Nothing) As frmMain
         StopMain()
@@ -58,13 +63,14 @@ Public Module Program
         Dim seen As New List(Of String)
         Dim watcher As New Windows.Forms.Timer With {.Interval = 200}
         Dim busy As Boolean
+        Dim closed As New HashSet(Of Form)
         AddHandler watcher.Tick,
             Sub()
                 For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
                     If open.Modal AndAlso open.Visible Then
                         If open.GetType().Name = "MessageBoxForm" Then
-                            seen.Add(CStr(open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(open)))
-                            open.Close()
+                            If closed.Add(open) Then seen.Add(CStr(open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(open)))
+                            open.DialogResult = DialogResult.OK
                         ElseIf answer IsNot Nothing AndAlso Not busy Then
                             ' Answered after this tick, so that a message box the answer opens
                             ' meets the next tick.

@@ -10,7 +10,7 @@ Public Class StartTests
             Assert.Equal(1, SysInfo.CamCount)
             Assert.Equal("Hall", main.lvAllCameraStatus.Items(0).SubItems(1).Text)
             Assert.True(main.tvSetting.Nodes.Count > 0)
-            Assert.True(Pump(5000, Function() main.lvAllCameraStatus.Items(0).SubItems(3).Text = "On-Link"))
+            Assert.True(Pump(5000, Function() main.vpCam0.BackgroundImage IsNot Nothing))
         Finally
             StopMain()
             camera.Stop()
