@@ -132,4 +132,19 @@ Public Class CameraListTests
             camera.Stop()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TheCameraConfigurationPageLinksToTheCamerasWebPage()
+        Opener.Install()
+        Dim main = StartMain(cameraIni:=Profile(New CameraServer With {.Port = 8123, .Name = "Web"}))
+        Try
+            Click(main.cmdSetting)
+            main.tvSetting.SelectedNode = main.tvSetting.Nodes(0).Nodes(0)
+            main.lvCameraConfig.Items(0).Selected = True
+            Click(main.btnLinkWebPage)
+            Assert.True(Pump(3000, Function() Opener.Opened = "http://127.0.0.1:8123"))
+        Finally
+            StopMain()
+        End Try
+    End Sub
 End Class

@@ -119,3 +119,28 @@ Public Module Program
         Return ini
     End Function
 End Module
+
+''' <summary>
+''' A desktop opener for the tests: an xdg-open first on PATH that notes what it was handed.
+''' </summary>
+Public Module Opener
+    Private ReadOnly m_Folder As String = Path.Combine(Path.GetTempPath(), "uvtest-opener")
+
+    Public ReadOnly Property Opened As String
+        Get
+            Dim list As String = Path.Combine(m_Folder, "opened")
+            Return If(File.Exists(list), File.ReadAllText(list).Trim(), "")
+        End Get
+    End Property
+
+    Public Sub Install()
+        Directory.CreateDirectory(m_Folder)
+        File.Delete(Path.Combine(m_Folder, "opened"))
+        Dim script As String = Path.Combine(m_Folder, "xdg-open")
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" >> """ & Path.Combine(m_Folder, "opened") & """" & vbLf)
+        Process.Start("chmod", "+x " & script).WaitForExit()
+        If Not Environment.GetEnvironmentVariable("PATH").StartsWith(m_Folder) Then
+            Environment.SetEnvironmentVariable("PATH", m_Folder & ":" & Environment.GetEnvironmentVariable("PATH"))
+        End If
+    End Sub
+End Module

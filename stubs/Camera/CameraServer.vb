@@ -29,6 +29,7 @@ Public Class CameraServer
     Public ReadOnly Commands As New List(Of String)
 
     Private ReadOnly m_Http As New HttpListener()
+    Private ReadOnly m_Random As New Random()
     Private m_Udp As UdpClient
 
     Public Sub Start()
@@ -117,10 +118,20 @@ Public Class CameraServer
         Return String.Concat(Encoding.UTF8.GetBytes(text).Select(Function(b) If(b > 32 AndAlso b < 127 AndAlso b <> 37 AndAlso b <> 61, ChrW(b).ToString(), "%" & b.ToString("X2"))))
     End Function
 
+    ''' <summary>The picture: the name and the time over a noisy scene, some 50 KB as a JPEG.</summary>
     Private Function Frame() As Byte()
-        Using picture As New Bitmap(320, 240), g As Graphics = Graphics.FromImage(picture), font As New Font(FontFamily.GenericSansSerif, 14), stream As New MemoryStream()
-            g.Clear(If(Motion, Color.DarkRed, Color.DarkSlateBlue))
+        Using picture As New Bitmap(320, 240, PixelFormat.Format24bppRgb), font As New Font(FontFamily.GenericSansSerif, 14), stream As New MemoryStream()
+            Dim pixels As BitmapData = picture.LockBits(New Rectangle(0, 0, 320, 240), ImageLockMode.WriteOnly, picture.PixelFormat)
+            Dim scene(pixels.Stride * 240 - 1) As Byte
+            SyncLock m_Random
+                m_Random.NextBytes(scene)
+            End SyncLock
+            Runtime.InteropServices.Marshal.Copy(scene, 0, pixels.Scan0, scene.Length)
+            picture.UnlockBits(pixels)
+            Dim g As Graphics = Graphics.FromImage(picture)
+            g.FillRectangle(If(Motion, Brushes.DarkRed, Brushes.DarkSlateBlue), 0, 0, 320, 80)
             g.DrawString(Name & vbCrLf & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & If(Motion, vbCrLf & "MOTION", ""), font, Brushes.White, 10, 10)
+            g.Dispose()
             picture.Save(stream, ImageFormat.Jpeg)
             Return stream.ToArray()
         End Using
