@@ -72,7 +72,7 @@ Partial Public Class frmMain
                 CamInfo(m_iCamNo(cboCameraOfMotion.SelectedIndex)).MotionRecording = chkMotionRecording.Checked
                 CamInfo(m_iCamNo(cboCameraOfMotion.SelectedIndex)).SendMail = chkSendMail.Checked
                 CamInfo(m_iCamNo(cboCameraOfMotion.SelectedIndex)).MotionTriggerOut = chkTriggerOut.Checked
-                If cboTriggerOutSec.SelectedIndex = 1 Then CamInfo(m_iCamNo(cboCameraOfMotion.SelectedIndex)).TriggerOutInterval = cboTriggerOutSec.SelectedIndex
+                If cboTriggerOutSec.SelectedIndex > -1 Then CamInfo(m_iCamNo(cboCameraOfMotion.SelectedIndex)).TriggerOutInterval = cboTriggerOutSec.SelectedIndex
                 Dim iSec As Int32
                 ' A stored interval is a combo index, and index n means n + 1 seconds. For
                 ' example, index 4 gives 5000 ms for the trigger-out timer, and index 0 gives 1000
@@ -250,8 +250,8 @@ Partial Public Class frmMain
                     ' trigger-in support is read.
                     If CamInfo(m_iCamNo(iNo)).SupportTriggerIn = True Then
                         If sStatus = "NA" Then lvAllCameraStatus.Items(iNo).SubItems((6 + 1) - iOffset).Text = m_sStatusString(8)
-                        If sStatus = "High" Then lvAllCameraStatus.Items(iNo).SubItems((6 + 1) - iOffset).Text = m_sStatusString(8)
-                        If sStatus = "Low" Then lvAllCameraStatus.Items(iNo).SubItems((6 + 1) - iOffset).Text = m_sStatusString(8)
+                        If sStatus = "High" Then lvAllCameraStatus.Items(iNo).SubItems((6 + 1) - iOffset).Text = m_sStatusString(9)
+                        If sStatus = "Low" Then lvAllCameraStatus.Items(iNo).SubItems((6 + 1) - iOffset).Text = m_sStatusString(10)
                     End If
                 End If
         End Select

@@ -164,6 +164,8 @@ Partial Public Class frmMain
         Dim sCamPath As String = SysInfo.RecordPath.TrimEnd("\"c) & "\" & CamInfo(iCam).RemoteHost & "_" & CamInfo(iCam).Port.ToString
 
         PutSettingToCamera(iCam)
+        ' An RS485 camera steers through its RS485 port only while the camera has it enabled.
+        If CamInfo(iCam).SupportRS485 Then RefreshCamRS485Status(iCam)
         Cam(iCam).TimeOut = ULX_TIMEOUT
         Cam(iCam).RecordPath = sCamPath & "\NormalRecordingFile"
         Cam(iCam).MotionRecordPath = sCamPath & "\MotionRecordingFile"

@@ -92,9 +92,9 @@ Partial Public Class frmMain
                     End If
                 End If
                 If p1 = 2 Then
-                    ' The mail attaches the snapshot saved as "Temp.jpg" in HandleMotionEvent.
-                    ' Windows paths ignore case, so "temp.jpg" is the same file.
-                    iResult = Cam(iCam).SendEMail(SysInfo.MailHost, SysInfo.MailFrom, SysInfo.MailTo, SysInfo.MailID, SysInfo.MailPWD, My.Application.Info.DirectoryPath & "\temp.jpg", SysInfo.MailSubject)
+                    ' The mail attaches the snapshot saved as "Temp.jpg" in HandleMotionEvent, by
+                    ' the same name, as file names can be case-sensitive.
+                    iResult = Cam(iCam).SendEMail(SysInfo.MailHost, SysInfo.MailFrom, SysInfo.MailTo, SysInfo.MailID, SysInfo.MailPWD, My.Application.Info.DirectoryPath & "\Temp.jpg", SysInfo.MailSubject)
                 End If
                 If p1 = 3 Then
                     ' Clearing this lets the next motion event take a new snapshot; until then

@@ -52,6 +52,19 @@ Public Module Program
         Return done IsNot Nothing AndAlso done()
     End Function
 
+    ''' <summary>True once the cameras in these slots show their frames.</summary>
+    Public Function Playing(ByVal main As frmMain, ByVal ParamArray slots As Integer()) As Boolean
+        Return Pump(5000, Function() slots.All(Function(slot) main.Cambg(slot).BackgroundImage IsNot Nothing))
+    End Function
+
+    ''' <summary>Adds the cameras as frmAddCamera does, with the login they take.</summary>
+    Public Sub AddCameras(ByVal main As frmMain, ByVal ParamArray cameras As CameraServer())
+        For Each server In cameras
+            TmpCamInfo = New stCamInfo With {.RemoteHost = "127.0.0.1", .Port = server.Port, .UserName = server.UserName, .Password = server.Password}
+            main.AddCameraIntoList()
+        Next
+    End Sub
+
     ''' <summary>A click on the control, as the user's mouse gives it.</summary>
     Public Sub Click(ByVal target As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})
@@ -144,3 +157,60 @@ Public Module Opener
         End If
     End Sub
 End Module
+
+''' <summary>
+''' An SMTP server on this machine for the tests, which keeps each mail it is sent.
+''' </summary>
+Public Class MailSink
+    Public ReadOnly Mails As New List(Of String)
+    Private ReadOnly m_Listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+
+    Public Sub New()
+        m_Listener.Start()
+        Dim server As New Thread(AddressOf Serve) With {.IsBackground = True}
+        server.Start()
+    End Sub
+
+    Public ReadOnly Property Port As Integer
+        Get
+            Return CType(m_Listener.LocalEndpoint, Net.IPEndPoint).Port
+        End Get
+    End Property
+
+    Public Sub [Stop]()
+        m_Listener.Stop()
+    End Sub
+
+    Private Sub Serve()
+        Try
+            Do
+                Using client = m_Listener.AcceptTcpClient(), reader As New StreamReader(client.GetStream()), writer As New StreamWriter(client.GetStream()) With {.AutoFlush = True, .NewLine = vbCrLf}
+                    Dim mail As Text.StringBuilder = Nothing
+                    writer.WriteLine("220 sink")
+                    Do
+                        Dim line As String = reader.ReadLine()
+                        If line Is Nothing Then Exit Do
+                        If mail IsNot Nothing AndAlso line = "." Then
+                            SyncLock Mails
+                                Mails.Add(mail.ToString())
+                            End SyncLock
+                            mail = Nothing
+                            writer.WriteLine("250 kept")
+                        ElseIf mail IsNot Nothing Then
+                            mail.AppendLine(line)
+                        ElseIf line.StartsWith("DATA") Then
+                            mail = New Text.StringBuilder()
+                            writer.WriteLine("354 go on")
+                        ElseIf line.StartsWith("QUIT") Then
+                            writer.WriteLine("221 bye")
+                            Exit Do
+                        Else
+                            writer.WriteLine("250 ok")
+                        End If
+                    Loop
+                End Using
+            Loop
+        Catch ex As Net.Sockets.SocketException
+        End Try
+    End Sub
+End Class

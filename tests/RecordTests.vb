@@ -21,10 +21,6 @@ Public Class RecordTests
         Next
     End Sub
 
-    Private Shared Function Playing(ByVal main As frmMain, ByVal ParamArray slots As Integer()) As Boolean
-        Return Pump(5000, Function() slots.All(Function(slot) main.Cambg(slot).BackgroundImage IsNot Nothing))
-    End Function
-
     <Fact>
     Public Sub SnapshotsSaveTheActiveCameraOrEveryCamera()
         Dim cameras = {StartCamera("One"), StartCamera("Two")}
