@@ -114,6 +114,26 @@ Public Class CameraListTests
     End Sub
 
     <Fact>
+    Public Sub SaveAsWritesAProfileThatLoadBringsBack()
+        Dim camera = StartCamera("Back")
+        Try
+            Dim main = StartMain(cameraIni:=Profile(camera))
+            Dim saved = Path.Combine(Path.GetDirectoryName(SysInfo.Profile), "saved.ini")
+            Choosing(main.SaveFileDialog, saved, Sub() Click(main.btnSaveAs))
+            Assert.Equal(saved, main.lblProfile.Text)
+            main.lvCamList.Items(0).Selected = True
+            Click(main.btnDeleteCamera)
+            Assert.Equal(0, main.lvCamList.Items.Count)
+            Choosing(main.OpenFileDialog, saved, Sub() Click(main.btnLoad))
+            Assert.Equal("Back", main.lvCamList.Items(0).SubItems(1).Text)
+            Assert.True(Playing(main, 0))
+        Finally
+            StopMain()
+            camera.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RefreshAsksForTheLoginOfAnUnauthorizedCamera()
         Dim camera = StartCamera("Shed", password:="secret")
         Try

@@ -65,6 +65,16 @@ Public Module Program
         Next
     End Sub
 
+    ''' <summary>Runs action and answers the file dialog that it opens with file.</summary>
+    Public Sub Choosing(ByVal dialog As FileDialog, ByVal file As String, ByVal action As Action)
+        Answering(action,
+            Sub(form)
+                Dim fields As Type = GetType(FileDialog)
+                DirectCast(fields.GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), ComboBox).Text = file
+                DirectCast(fields.GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), Button).PerformClick()
+            End Sub)
+    End Sub
+
     ''' <summary>A click on the control, as the user's mouse gives it.</summary>
     Public Sub Click(ByVal target As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, New Object() {EventArgs.Empty})

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports Camera
 
 Public Class RecordTests
@@ -164,12 +163,7 @@ Public Class RecordTests
         Try
             Dim recording = Path.Combine(SysInfo.RecordPath, "chosen.avi")
             File.WriteAllText(recording, "")
-            Answering(Sub() Click(main.cmdPlay),
-                Sub(dialog)
-                    Dim fields = main.OpenFileDialog.GetType().BaseType
-                    DirectCast(fields.GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main.OpenFileDialog), ComboBox).Text = recording
-                    DirectCast(fields.GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main.OpenFileDialog), Button).PerformClick()
-                End Sub)
+            Choosing(main.OpenFileDialog, recording, Sub() Click(main.cmdPlay))
             Assert.True(Pump(3000, Function() Opener.Opened = recording))
         Finally
             StopMain()
