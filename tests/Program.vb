@@ -125,10 +125,22 @@ Public Module Program
 
     ''' <summary>A camera stand-in on a free port of the device search's range.</summary>
     Public Function StartCamera(ByVal name As String, Optional ByVal password As String = "admin") As CameraServer
-        Dim camera As New CameraServer With {.Port = m_NextPort, .Name = name, .Password = password, .Location = name & " room", .MacAddress = "00:0E:53:00:00:" & (m_NextPort Mod 100).ToString("00")}
-        m_NextPort += 1
-        camera.Start()
-        Return camera
+        Do
+            Dim port As Integer = m_NextPort
+            m_NextPort += 1
+            Try
+                Dim http As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, port)
+                http.Start()
+                http.Stop()
+                Using New Net.Sockets.UdpClient(port)
+                End Using
+            Catch ex As Net.Sockets.SocketException
+                Continue Do
+            End Try
+            Dim camera As New CameraServer With {.Port = port, .Name = name, .Password = password, .Location = name & " room", .MacAddress = "00:0E:53:00:00:" & (port Mod 100).ToString("00")}
+            camera.Start()
+            Return camera
+        Loop
     End Function
 
     ''' <summary>The Camera.ini lines of the given cameras, as WriteCameraSettingFile writes them.</summary>
