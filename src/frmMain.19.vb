@@ -48,6 +48,8 @@ Partial Public Class frmMain
 
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         PutViewHWnd()
+        ' A scan that was on at the last close goes on; as in cmdSetting, it needs two cameras.
+        If SysInfo.ViewMode = 4 And SysInfo.CamCount < 2 Then SysInfo.ViewMode = 0
         ChangeViewMode(SysInfo.ViewMode)
         tmrScan.Enabled = (SysInfo.ViewMode = 4)
         RefreshViewSelectBtnStatus()
