@@ -83,7 +83,6 @@ Namespace AxULVIEWACTIVEXLib
         Private m_Shown As Image
         Private m_Record As AviFile
         Private m_MotionRecord As AviFile
-        Private m_Talking As Boolean
 
         Public Sub New()
             ' The events are marshalled through this handle, which belongs to the thread that made
@@ -164,7 +163,6 @@ Namespace AxULVIEWACTIVEXLib
         Public Sub [Stop]()
             Interlocked.Increment(m_Generation)
             m_Link = -1
-            m_Talking = False
         End Sub
 
         Private Sub PlayLoop(ByVal generation As Integer)
@@ -336,12 +334,11 @@ Namespace AxULVIEWACTIVEXLib
         ''' <summary>-1 when talking starts, which needs the live view on-link; 3 otherwise.</summary>
         Public Function AudioTalk() As Integer
             If m_Link <> 0 Then Return 3
-            m_Talking = True
             Return -1
         End Function
 
+        ''' <summary>No sound device carries the talk here, so there is nothing to stop.</summary>
         Public Sub StopAudioTalk()
-            m_Talking = False
         End Sub
 
         Public Sub StopAudioListen()
