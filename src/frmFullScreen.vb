@@ -165,9 +165,9 @@ Public Class frmFullScreen
             swBottom = skCam(i).SkinObject.FindObject("Bottom")
             swLeft = skCam(i).SkinObject.FindObject("Left")
             swRight = skCam(i).SkinObject.FindObject("Right")
-            ' Single view (0) and scan (5) show no highlight, so every border is set to 0. In
+            ' Single view (0) and scan (4) show no highlight, so every border is set to 0. In
             ' tiled modes only iCam gets 255.
-            If SysInfo.ViewMode = 5 Or SysInfo.ViewMode = 0 Then
+            If SysInfo.ViewMode = 4 Or SysInfo.ViewMode = 0 Then
                 szActive = "BgColor 0 -"
             Else
                 If i = iCam Then
@@ -214,7 +214,7 @@ Public Class frmFullScreen
 
 
     ''' <summary>
-    ''' Modes 0 to 3 are 1, 4, 9 and 16 tiles. Mode 4 keeps the current layout. Mode 5 shows the
+    ''' Modes 0 to 3 are 1, 4, 9 and 16 tiles. Mode 4, the scan, shows the
     ''' current scan camera alone. Every mode ends by redrawing the border for ActiveCam.
     ''' </summary>
     Public Sub ChangeViewMode(ByVal iMode As Integer)
@@ -228,7 +228,6 @@ Public Class frmFullScreen
             Case 3
                 Call ViewMode3(SysInfo.ActiveCam)
             Case 4
-            Case 5
                 Call ViewMode0(m_iCamNo(SysInfo.ScanIndex))
         End Select
 

@@ -118,7 +118,7 @@ Partial Public Class frmMain
                                     CamStopRecord(m_iCamNo(i), 1, 0, 0)
                                 End If
                             Else
-                                bStop = True
+                                CamStopRecord(m_iCamNo(i), 1, 0, 0)
                             End If
                         End If
                     End If

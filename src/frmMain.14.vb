@@ -346,7 +346,7 @@ Partial Public Class frmMain
             ' Nodes(n) counts top-level nodes only, so children added under a node do not shift
             ' the indexes of later top-level nodes. Each parent must exist before its child is
             ' added by index. The top-level order is Camera List, Recording Configuration, Motion
-            ' Configuration, Account, Other, About, with one child under each of the first three.
+            ' Configuration, Account, Other, About, Audio, with one child under each of the first three.
             Me.tvSetting.Nodes(0).Nodes.Add(m_sNodeString(1))
             Me.tvSetting.Nodes.Add(m_sNodeString(2))
             Me.tvSetting.Nodes(1).Nodes.Add(m_sNodeString(3))
@@ -355,6 +355,7 @@ Partial Public Class frmMain
             Me.tvSetting.Nodes.Add(m_sNodeString(6))
             Me.tvSetting.Nodes.Add(m_sNodeString(7))
             Me.tvSetting.Nodes.Add(m_sNodeString(8))
+            Me.tvSetting.Nodes.Add("Audio")
 
             ' Expands the three top-level nodes that have a child, so the children show at
             ' startup.

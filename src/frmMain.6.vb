@@ -393,6 +393,8 @@ Partial Public Class frmMain
 
             For I = 0 To 15
                 ClearCamera(I)
+                m_iCamNo(I) = I
+                CamInfo(I).Index = I
 
                 m_iTotalDatesSch(I) = 0
             Next I

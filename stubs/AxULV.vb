@@ -319,7 +319,7 @@ Namespace AxULVIEWACTIVEXLib
                         Using client As New SmtpClient(server(0), If(server.Length > 1, Integer.Parse(server(1)), 25)),
                               mail As New MailMessage(from, [to], subject, RemoteHost & ":" & RemotePort.ToString() & " " & Date.Now.ToString())
                             If id <> "" Then client.Credentials = New NetworkCredential(id, pwd)
-                            If File.Exists(attachment) Then mail.Attachments.Add(New Attachment(attachment))
+                            If File.Exists(attachment) Then mail.Attachments.Add(New Attachment(New MemoryStream(File.ReadAllBytes(attachment)), Path.GetFileName(attachment)))
                             client.Send(mail)
                         End Using
                     Catch ex As Exception

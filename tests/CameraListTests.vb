@@ -90,6 +90,25 @@ Public Class CameraListTests
     End Sub
 
     <Fact>
+    Public Sub LoadAfterADeleteKeepsEveryCameraWhenOneIsAdded()
+        Dim delta = StartCamera("Delta")
+        Try
+            Dim main = StartMain(cameraIni:=Profile({"Alpha", "Bravo", "Charlie"}.Select(Function(name, i) New CameraServer With {.Port = i + 1, .Name = name}).ToArray()))
+            main.lvCamList.Items(0).Selected = True
+            Click(main.btnDeleteCamera)
+            Click(main.btnSave)
+            Choosing(main.OpenFileDialog, SysInfo.Profile, Sub() Click(main.btnLoad))
+            AddCameras(main, delta)
+            Click(main.btnSave)
+            Dim saved = File.ReadAllText(SysInfo.Profile)
+            Assert.Equal({"Bravo", "Charlie", "Delta"}, Enumerable.Range(0, 3).Select(Function(i) PetchString(saved, "Camera" & i.ToString(), "Name", 1)))
+        Finally
+            StopMain()
+            delta.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SavesTheProfileThatTheNextStartLoads()
         Dim cameras = {StartCamera("Left"), StartCamera("Right")}
         Try

@@ -72,9 +72,11 @@ Public Class MotionTests
             Assert.Contains(PasteString("MailTo", 1, "guard@example.com"), File.ReadAllText(Path.Combine(AppDir, "System.ini")))
             Assert.True(Playing(main, 0))
             camera.Motion = True
-            Assert.True(Pump(10000, Function() sink.Mails.Count > 0))
+            ' Each mail, not only the first, carries a picture: base64 of a JPEG starts "/9j/".
+            Assert.True(Pump(15000, Function() sink.Mails.Count > 1))
+            Assert.All(sink.Mails.Take(2), Sub(mail) Assert.Contains("attachment; filename=Temp.jpg", mail))
+            Assert.All(sink.Mails.Take(2), Sub(mail) Assert.Contains("/9j/", mail))
             Assert.Contains("Subject: Motion", sink.Mails(0))
-            Assert.Contains("attachment; filename=Temp.jpg", sink.Mails(0))
             Assert.True(Pump(3000, Function() Not CamInfo(0).IsSendMail))
         Finally
             StopMain()

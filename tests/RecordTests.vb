@@ -157,6 +157,18 @@ Public Class RecordTests
     End Sub
 
     <Fact>
+    Public Sub AWeeklySlotThatEndedAtMidnightStopsRecording()
+        Dim main = StartMain(cameraIni:=Profile(New CameraServer With {.Port = 1, .Name = "Night"}))
+        Try
+            ScheduleInfo(0) = New stScheduleRecordingInfo With {.Type = 1, .DayOfWeek = (Date.Now.DayOfWeek + 6) Mod 7, .IndexOfDay = 47}
+            main.CamStartRecord(0, 1, 0, 0)
+            Assert.True(Pump(4000, Function() Not CamInfo(0).IsScheduleRecord))
+        Finally
+            StopMain()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PlayOpensTheChosenRecording()
         Opener.Install()
         Dim main = StartMain()

@@ -85,6 +85,22 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub FullScreenDuringAScanShowsTheScannedCameraAlone()
+        Dim main = StartWith(2, PasteString("ScanDelay", 0, "10"))
+        Try
+            Click(main.cmdScan)
+            Click(main.cmdViewModeFull)
+            Pump(300)
+            Dim frmFullScreen = UV.My.MyProject.Forms.frmFullScreen
+            Assert.Equal({frmFullScreen.vpCam0}, frmFullScreen.Cambg.Where(Function(panel) panel.Visible))
+            Assert.Equal(frmFullScreen.Width, frmFullScreen.vpCam0.Width)
+        Finally
+            UV.My.MyProject.Forms.frmFullScreen = Nothing
+            StopMain()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ScanShowsEachCameraInTurnUntilClickedAgain()
         Dim main = StartWith(2, PasteString("ScanDelay", 0, "2"))
         Try
@@ -144,7 +160,8 @@ Public Class ViewTests
             Dim pages As New Dictionary(Of String, Panel) From {
                 {"Camera List", main.palCameraList}, {"Camera Configuration", main.palCameraConfig}, {"Recording Configuration", main.palRecord},
                 {"Schedule-Recording Configuration", main.palSchedule}, {"Motion Configuration", main.palMotion}, {"EMail Configuration", main.palEMail},
-                {"Account", main.palAccount}, {"Other", main.palOther}, {"About", main.palAbout}}
+                {"Account", main.palAccount}, {"Other", main.palOther}, {"About", main.palAbout}, {"Audio", main.palAudio}}
+            Assert.Equal(pages.Count, main.tvSetting.GetNodeCount(True))
             For Each node In main.tvSetting.Nodes.Cast(Of TreeNode).SelectMany(Function(top) {top}.Concat(top.Nodes.Cast(Of TreeNode)))
                 main.tvSetting.SelectedNode = node
                 Assert.True(pages(node.Text).Visible, node.Text)
