@@ -6,7 +6,7 @@ Partial Public Class frmMain
 
     Private Sub tmrSchedule_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrSchedule.Tick
         Dim i As Integer
-        Dim bToday, bStart, bStop As Boolean
+        Dim bToday, bStart As Boolean
         Dim dNow As Date
         Dim dStart As Date
         Dim dTempDate As Date
@@ -95,7 +95,6 @@ Partial Public Class frmMain
                                 CamStopRecord(m_iCamNo(i), 1, 0, 0)
                             End If
                         Else
-                            bStop = False
                             dNow = Now
                             ' The slot end is only computed while the weekday still matches the
                             ' weekday stored when recording started.
