@@ -122,13 +122,13 @@ Public Class frmAddDateSchedule
             If sID <> "" Then
                 Me.grpStart.Text = sID
             Else
-                Me.grpStart.Text = "Search"
+                Me.grpStart.Text = "Start"
             End If
             sID = PetchString(sBuff, Me.Name, "grpStop", 1)
             If sID <> "" Then
                 Me.grpStop.Text = sID
             Else
-                Me.grpStop.Text = "Input"
+                Me.grpStop.Text = "Stop"
             End If
             sID = PetchString(sBuff, Me.Name, "lblDate", 1)
             If sID <> "" Then

@@ -197,7 +197,7 @@ Public Class frmFullScreen
                 End If
                 ' Only the active camera can hold audio focus, and only if its listen flag is set.
                 ' Every other camera loses focus on each call.
-                If CamInfo(m_iCamNo(i)).IsListen Then
+                If CamInfo(i).IsListen Then
                     frmMain.Cam(i).FocusCamera = True
 
                 Else

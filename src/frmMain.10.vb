@@ -368,7 +368,7 @@ Partial Public Class frmMain
             If iSel > -1 Then
                 lvDatesSchedule.Items.Clear()
                 ' When the camera has no date entries, the list is left empty.
-                If m_iTotalDatesSch(iSel) <= 0 Then
+                If m_iTotalDatesSch(m_iCamNo(iSel)) <= 0 Then
                     Exit Sub ' when we pick an empty camera
                 End If
                 For i = 0 To m_iTotalDatesSch(m_iCamNo(iSel)) - 1
@@ -379,7 +379,8 @@ Partial Public Class frmMain
                     lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStopDate(i + (5 * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
                 Next
             End If
-        Else
+        ElseIf iSel > -1 Then
+            ' With no camera chosen the weekly list is left as it was, as the dates list is.
             For i = 0 To 47
                 ' Day tab 0 is selected on every pass, so the list always shows day 0 when this
                 ' loop fills it.

@@ -42,14 +42,13 @@ Partial Public Class frmMain
                                         CamStartRecord(m_iCamNo(i), 1, 0, 0)
                                         HandleBtnBitmap(cmdRecord, 3)
                                     Else
-                                        PutStatusText(CamInfo(SysInfo.ActiveCam).Index, "Record", "DiskFull")
+                                        PutStatusText(CamInfo(m_iCamNo(i)).Index, "Record", "DiskFull")
                                     End If
                                     ' Type 0 and the range index are kept so that the stop check
                                     ' can find this range's stop date at m_dStopDate(Index +
                                     ' camera * 5).
                                     ScheduleInfo(m_iCamNo(i)).Type = 0
                                     ScheduleInfo(m_iCamNo(i)).Index = nRecType
-                                    CamStartRecord(m_iCamNo(i), 1, 0, 0)
                                     bToday = True
                                     Exit For
                                 End If

@@ -267,8 +267,8 @@ ErrorHandler:
 
     ''' <summary>
     ''' Builds the whole file in memory and writes it in a single call at the end. An error while
-    ''' building therefore leaves the existing file untouched. Returns -1 whether or not the write
-    ''' succeeds.
+    ''' building therefore leaves the existing file untouched. Returns -1 when the file is written and
+    ''' 0 when an error stops it.
     ''' </summary>
     Private Function WriteCameraSettingFile() As Integer
         On Error GoTo ErrorHandler
@@ -392,7 +392,7 @@ ErrorHandler:
         My.Computer.FileSystem.WriteAllText(SysInfo.Profile, gIni, False)
         Return iRet
 ErrorHandler:
-        Return iRet
+        Return 0
     End Function
 
 

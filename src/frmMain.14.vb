@@ -20,8 +20,7 @@ Partial Public Class frmMain
         ' without its own Return.
         ReadLanguageFile = -1
 
-        ' Cleared in both branches, but only the file branch adds alarm choices. Without a file
-        ' cboAlarmType stays empty.
+        ' Cleared once here; both branches then add the alarm choices.
         cboAlarmType.Items.Clear()
         ' The file must sit in the executable's folder. It is read once, and every lookup below
         ' parses the same string.
@@ -430,14 +429,14 @@ Partial Public Class frmMain
             If sValue <> "" Then
                 Me.btnLoad.Text = sValue
             Else
-                Me.btnLoad.Text = "Delete Camera"
+                Me.btnLoad.Text = "Load"
             End If
 
             sValue = PetchString(sFileContent, "PageOfCameraList", "btnSaveAs", 1)
             If sValue <> "" Then
                 Me.btnSaveAs.Text = sValue
             Else
-                Me.btnSaveAs.Text = "Add Camera"
+                Me.btnSaveAs.Text = "Save as"
             End If
 
             sValue = PetchString(sFileContent, "PageOfCameraList", "btnRefresh", 1)
@@ -451,7 +450,7 @@ Partial Public Class frmMain
             If sValue <> "" Then
                 Me.btnSave.Text = sValue
             Else
-                Me.btnSave.Text = "Profile"
+                Me.btnSave.Text = "Save"
             End If
 
             'page of camera configuration
@@ -508,7 +507,7 @@ Partial Public Class frmMain
             If sValue <> "" Then
                 Me.grpRecordPath.Text = sValue
             Else
-                Me.grpRecordPath.Text = "Link web page"
+                Me.grpRecordPath.Text = "Recording File Path"
             End If
 
             sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "grpEachRecordingFileSize", 1)
@@ -1013,8 +1012,7 @@ Partial Public Class frmMain
 
         Else
             ' Without language.ulv the window gets a fixed English layout and the method returns
-            ' 1. m_sMessage, the labels, the buttons and the alarm choices are not assigned in
-            ' this branch.
+            ' 1. m_sMessage, the labels and the buttons are not assigned in this branch.
             Me.Text = "UltraView"
             ' These widths equal the default-model widths of the file branch. All eight columns
             ' are added whatever OEM_MODEL holds.
@@ -1076,6 +1074,15 @@ Partial Public Class frmMain
             Me.lvDatesSchedule.Columns.Add("No.", 50)
             Me.lvDatesSchedule.Columns.Add("Start time", 150)
             Me.lvDatesSchedule.Columns.Add("Stop time", 150)
+
+            ' The same Beep and Music choices as the file branch gives without their keys.
+            Me.cboAlarmType.Items.Add("Beep")
+            m_iAlarmSele2Type(0) = 0
+            m_iAlarmType2Sele(0) = 0
+            Me.cboAlarmType.Items.Add("Music")
+            m_iAlarmSele2Type(1) = 1
+            m_iAlarmType2Sele(1) = 1
+            cboAlarmType.SelectedIndex = 0
             Return 1
         End If
         ' Stops normal flow from running into ErrHandler. The result is then the -1 set at the top

@@ -226,7 +226,7 @@ Partial Public Class frmMain
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
             HandleBtnBitmap(cmdRight, 4)
         Else
-            HandleBtnBitmap(cmdRight, 0)
+            HandleBtnBitmap(cmdRight, 1)
         End If
     End Sub
 

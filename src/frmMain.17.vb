@@ -150,7 +150,11 @@ Partial Public Class frmMain
                 ' Only pixels exactly equal to the key become transparent; close shades are kept.
                 ' A skin bitmap's background must therefore use that exact colour.
                 objBitmap.MakeTransparent(transparent)
+                ' The picture it replaces belongs to this button alone, so it is let go, and its
+                ' skin file with it.
+                Dim oldImage As System.Drawing.Image = obj.Image
                 obj.Image = objBitmap
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 Return True
             Else
                 ' A missing skin file returns False and does not fall back to the built-in

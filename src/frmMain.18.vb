@@ -102,16 +102,22 @@ Partial Public Class frmMain
     End Sub
     ''' <summary>
     ''' This is a Windows Forms timer, so the handler runs on the UI thread. The second repaint pass
-    ''' comes after the pause.
+    ''' comes on the next tick, two seconds later, so the window never waits for it.
     ''' </summary>
     Private Sub tmrUIRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrUIRefresh.Tick
+        Static bSecondPass As Boolean
         panelLogo.Refresh()
         panelControl.Refresh()
         panellViewSelection.Refresh()
         panelCamera.Refresh()
         panelSystem.Refresh()
         panelPT.Refresh()
-        Sleep(2000)
+        bSecondPass = Not bSecondPass
+        If bSecondPass Then
+            tmrUIRefresh.Interval = 2000
+            Exit Sub
+        End If
+        tmrUIRefresh.Interval = 500
         panelLogo.Refresh()
         panelControl.Refresh()
         panellViewSelection.Refresh()

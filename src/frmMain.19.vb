@@ -133,12 +133,12 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ListCamera(ByVal I As Integer)
         lvAllCameraStatus.Items.Add(CamInfo(m_iCamNo(I)).RemoteHost)
-        lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(CamInfo(I).Name)
+        lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(CamInfo(m_iCamNo(I)).Name)
 
         ' The number of sub-items depends on OEM_MODEL. "Hawking" drops the
         ' location column and "NC Monitor JP" drops the last status column.
         If OEM_MODEL <> "Hawking" Then
-            lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(CamInfo(I).Location)
+            lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(CamInfo(m_iCamNo(I)).Location)
         End If
 
         lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(m_sStatusString(1))

@@ -472,10 +472,10 @@ Partial Public Class frmMain
                 CamInfo(i).DaysTotalSchedule = 0
                 m_iTotalDatesSch(i) = 0
                 ' m_bDaysSch holds 48 entries per day and 7 days per camera, so slot i starts at
-                ' i*336. Only the 48 entries of the day tab currently selected are cleared. For
-                ' example, camera 2 on day 3 clears indexes 816 to 863.
-                For Month = 0 To 47
-                    m_bDaysSch(i * 48 * 7 + tabDaysSchedule.SelectedIndex * 48 + Month) = False
+                ' i*336. All seven days are cleared. For example, camera 2 clears indexes 672 to
+                ' 1007.
+                For Month = 0 To 48 * 7 - 1
+                    m_bDaysSch(i * 48 * 7 + Month) = False
                 Next
                 ' TriggerOutInterval is stored as a zero-based choice and the period in seconds is
                 ' that value plus one. The default 19 gives (19+1)*1000 = 20000 ms, which matches

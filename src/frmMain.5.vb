@@ -632,13 +632,13 @@ Partial Public Class frmMain
                 ' The scan starts at display position 0 and shows that camera alone. tmrScan then
                 ' advances ScanIndex.
                 SysInfo.ScanIndex = 0
-                SysInfo.ActiveCam = 0
+                SysInfo.ActiveCam = m_iCamNo(SysInfo.ScanIndex)
                 Call ViewLayout(m_iCamNo(SysInfo.ScanIndex), 1)
 
                 tmrScan.Enabled = True
-                PutActiveBorder(0)
-                ' ActiveCam is 0 here, so the first row of the status list is selected.
-                lvAllCameraStatus.Items(SysInfo.ActiveCam).Selected = True
+                PutActiveBorder(SysInfo.ActiveCam)
+                ' ScanIndex is 0 here, so the first row of the status list is selected.
+                lvAllCameraStatus.Items(SysInfo.ScanIndex).Selected = True
                 Call HandleBtnBitmap(cmdScan, 3)
             Else
                 VB.MsgBox(m_sMessage(13), vbExclamation, My.Application.Info.Title)

@@ -330,7 +330,7 @@ Partial Public Class frmMain
 
     Private Sub btnSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSave.Click
 
-        WriteCameraSettingFile()
+        If WriteCameraSettingFile() <> -1 Then MsgBox(m_sMessage(5), MsgBoxStyle.Exclamation)
 
     End Sub
 
@@ -344,7 +344,7 @@ Partial Public Class frmMain
             ' leaves Profile and the label unchanged.
             SysInfo.Profile = SaveFileDialog.FileName
 
-            WriteCameraSettingFile()
+            If WriteCameraSettingFile() <> -1 Then MsgBox(m_sMessage(5), MsgBoxStyle.Exclamation)
             lblProfile.Text = SysInfo.Profile
         End If
 

@@ -32,6 +32,7 @@ Partial Public Class frmMain
         Dim i As Integer
         Dim strTemp() As String
         Dim MaxCam As Integer
+        Dim iOldRecycleSize As Integer
 
         If My.Computer.FileSystem.DirectoryExists(lblRecordPath.Text) Then
             SysInfo.RecordPath = lblRecordPath.Text
@@ -69,6 +70,7 @@ Partial Public Class frmMain
             cboFileSize.SelectedIndex = 0
         End If
 
+        iOldRecycleSize = SysInfo.RecycleSize
         SysInfo.RecycleSize = nudRecycleSize.Value
 
         strDirectory = SysInfo.RecordPath.Substring(SysInfo.RecordPath.Length - 1)
@@ -81,6 +83,17 @@ Partial Public Class frmMain
         strFilePath = Mid(strDirectory, 1, strDirectory.Length - 1)
         If Not My.Computer.FileSystem.DirectoryExists(strFilePath) Then
             My.Computer.FileSystem.CreateDirectory(strFilePath)
+        End If
+
+        ' The space check covers every camera at once, so it runs before any camera is changed. A
+        ' refused size puts the previous one back and skips WriteMainSettingFile.
+        If Not CheckTotalRecordSpace(SysInfo.CamCount, CInt(nudRecycleSize.Value)) Then
+            MsgBox(m_sMessage(14), MsgBoxStyle.Exclamation)
+            SysInfo.RecycleSize = iOldRecycleSize
+            nudRecycleSize.Value = SysInfo.RecycleSize
+            nudRecycleSize.Select(0, nudRecycleSize.Value.ToString.Length)
+            nudRecycleSize.Focus()
+            Exit Sub
         End If
 
         For CamNo = 0 To SysInfo.CamCount - 1
@@ -153,17 +166,6 @@ Partial Public Class frmMain
                 DoRecycle(m_iCamNo(CamNo), 1)  '1 - Motion, 0 - Normal
             End If
 
-            ' This runs inside the loop, so an exit here leaves the cameras already handled with
-            ' their new paths and recycle flags, and skips WriteMainSettingFile, so nothing from
-            ' this click is saved.
-            If Not CheckTotalRecordSpace(SysInfo.CamCount, CInt(nudRecycleSize.Value)) Then
-                MsgBox(m_sMessage(14), MsgBoxStyle.Exclamation)
-                nudRecycleSize.Value = SysInfo.RecycleSize
-                nudRecycleSize.Select(0, nudRecycleSize.Value.ToString.Length)
-                nudRecycleSize.Focus()
-                Exit Sub
-            End If
-
         Next
 
         WriteMainSettingFile()
@@ -222,10 +224,13 @@ Partial Public Class frmMain
 
     Private Sub btnApplyProxy_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles btnApplyProxy.Click
         If chkEnableProxy.Checked Then
+            ' A port that is not a number is refused before anything changes.
+            If Not IsNumeric(Trim(txtProxyPort.Text)) Then
+                MsgBox(m_sMessage(2), MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             SysInfo.EnableProxyServer = True
             SysInfo.ProxyServerHost = Trim(txtProxyServer.Text)
-            ' The port text must be numeric. CLng throws otherwise, after EnableProxyServer has
-            ' already been set to True.
             SysInfo.ProxyServerPort = CLng(Trim(txtProxyPort.Text))
             SysInfo.BypassLocalIP = chkBypassProxy.Checked
         Else
@@ -310,6 +315,8 @@ Partial Public Class frmMain
             End If
 
         Catch ex As InvalidOperationException
+            tmrSchedule.Enabled = True
+            Me.Cursor = Cursors.Arrow
             MsgBox(ex.Message)
             Return
         End Try

@@ -422,15 +422,15 @@ Partial Public Class frmMain
 		SysInfo.ScanIndex = SysInfo.ScanIndex + 1
 		If SysInfo.ScanIndex >= SysInfo.CamCount Then SysInfo.ScanIndex = 0
 		
-		SysInfo.ActiveCam = SysInfo.ScanIndex
+		SysInfo.ActiveCam = m_iCamNo(SysInfo.ScanIndex)
 		' In full-screen mode, only the full-screen form shows the camera and the status list
 		' selection is left alone.
 		If SysInfo.FullScreenMode Then
             frmFullScreen.ViewMode0(m_iCamNo(SysInfo.ScanIndex))
         Else
             ViewLayout(m_iCamNo(SysInfo.ScanIndex), 1)
-            ' The row is picked by ActiveCam, which here equals ScanIndex, a list position.
-            lvAllCameraStatus.Items.Item(SysInfo.ActiveCam).Selected = True
+            ' ScanIndex is the list position, so it is also the camera's row.
+            lvAllCameraStatus.Items.Item(SysInfo.ScanIndex).Selected = True
 		End If
 	End Sub
 

@@ -17,8 +17,10 @@ Public Class frmPlay
             cboStopHour.Items.Add(Trim(Cnt.ToString))
         Next
         cboStartHour.SelectedIndex = Now.Hour
-        ' The stop hour wraps past midnight. At 23:15 the start is 23 and the stop is 0.
+        ' The stop hour wraps past midnight. At 23:15 the start is 23 and the stop is 0 on the next
+        ' day.
         cboStopHour.SelectedIndex = DateAdd(DateInterval.Hour, 1, Now).Hour
+        dtpStop.Value = DateAdd(DateInterval.Hour, 1, Now)
         If SysInfo.CamCount > 0 Then
             cboPlay.Items.Clear()
             For iCam = 0 To SysInfo.CamCount - 1
@@ -26,8 +28,8 @@ Public Class frmPlay
                 cboPlay.Items.Add(strCam)
             Next
             cboPlay.SelectedIndex = 0
-            CheckPath(0)
-            RefreshFile(0)
+            CheckPath(m_iCamNo(0))
+            RefreshFile(m_iCamNo(0))
         End If
 
         dtpStart.Enabled = False

@@ -25,7 +25,7 @@ Module modFunction
         ReDim cr(0)
         cr(0) = Chr(10)
         ' Lines are split on LF only and any trailing CR is cut off next, so text with either CRLF
-        ' or LF endings parses.
+        ' or LF endings parses. A value over several lines comes back with CRLF between them.
         tmpArray = strContent.Split(cr)
         iLenContent = tmpArray.Length
         bDataFound = False
@@ -42,15 +42,14 @@ Module modFunction
             If bDataFound = True Then
 
                 If tmpString <> "" Then
-                    LastString = LastString + tmpArray(i)
-                    If tmpArray(i).Length > 2 Then
-
-                        If tmpArray(i)(tmpArray(i).Length - 2) = ChrW(34) Then
-                            bDataFound = False
-                            got_str = True
-                            Exit For
-                        End If
-
+                    LastString = LastString + tmpString
+                    ' The value ends on the line whose last character is the closing quote, which
+                    ' is not part of the value.
+                    If tmpString(tmpString.Length - 1) = ChrW(34) Then
+                        LastString = LastString.Substring(0, LastString.Length - 1)
+                        bDataFound = False
+                        got_str = True
+                        Exit For
                     End If
 
                     LastString = LastString + Chr(13) + Chr(10)
@@ -117,8 +116,7 @@ Module modFunction
 
                                 ' Splitting on quotes gives three parts when the value closes on
                                 ' the same line. With two parts the value carries on over later
-                                ' lines until one whose character just before the trailing CR is a
-                                ' quote.
+                                ' lines until one that ends with a quote.
                                 If tmpArray3.Length > 1 Then
 
                                     LastString = tmpArray3(1)
@@ -225,8 +223,10 @@ Module modFunction
         ' A non-negative code comes back as that single character.
         If intIn < 0 Then
             Dim test As String
-            test = CStr(intIn + 65536)
-            Chex = "%" & Left(Hex(intIn), 2) & "%" & Right(Hex(intIn), 2)
+            ' A negative code is a double-byte character: adding 65536 gives its two bytes, so
+            ' -23636 becomes A3AC and is written %A3%AC.
+            test = Hex(intIn + 65536)
+            Chex = "%" & Left(test, 2) & "%" & Right(test, 2)
         Else
             Chex = Chr(intIn)
         End If

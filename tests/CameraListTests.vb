@@ -65,7 +65,9 @@ Public Class CameraListTests
     Public Sub DeletesTheSelectedCameraAndAddsInTheFreedSlot()
         Dim cameras = {StartCamera("A"), StartCamera("B"), StartCamera("C"), StartCamera("D")}
         Try
-            Dim main = StartMain(cameraIni:=Profile(cameras(0), cameras(1), cameras(2)))
+            ' A records on Mondays at 06:00, a day that is not the one the schedule page shows.
+            Dim main = StartMain(cameraIni:=Profile(cameras(0), cameras(1), cameras(2)).Replace("[Camera1]", PasteString("DaysEnable60", 2, "True") & "[Camera1]"))
+            Assert.True(m_bDaysSch(60))
             For Each name In {"A", "B"}
                 main.lvCamList.Items.Cast(Of ListViewItem).First(Function(row) row.SubItems(1).Text = name).Selected = True
                 Click(main.btnDeleteCamera)
@@ -81,6 +83,7 @@ Public Class CameraListTests
             For slot = 0 To 15
                 Assert.Equal(slot, CInt(m_iCamNo(CamInfo(slot).Index)))
             Next
+            Assert.DoesNotContain(True, m_bDaysSch.Take(48 * 7))
         Finally
             StopMain()
             For Each server In cameras
@@ -182,6 +185,19 @@ Public Class CameraListTests
             main.lvCameraConfig.Items(0).Selected = True
             Click(main.btnLinkWebPage)
             Assert.True(Pump(3000, Function() Opener.Opened = "http://127.0.0.1:8123"))
+        Finally
+            StopMain()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub SaveTellsWhenTheProfileCannotBeWritten()
+        Dim main = StartMain(cameraIni:=Profile(New CameraServer With {.Port = 1, .Name = "Kept"}))
+        Try
+            Dim folder = Path.Combine(SysInfo.RecordPath, "gone")
+            Directory.CreateDirectory(folder)
+            Choosing(main.SaveFileDialog, Path.Combine(folder, "saved.ini"), Sub() Click(main.btnSaveAs))
+            Directory.Delete(folder, True)
+            Assert.Equal({m_sMessage(5)}, Answering(Sub() Click(main.btnSave)))
         Finally
             StopMain()
         End Try

@@ -172,4 +172,39 @@ Public Class MotionTests
             File.Move(language & ".off", language)
         End Try
     End Sub
+    <Fact>
+    Public Sub FullScreenKeepsTheSoundOfTheActiveCameraAfterADelete()
+        Dim first = StartCamera("First"), camera = StartCamera("Heard")
+        Try
+            Dim main = StartMain()
+            AddCameras(main, first, camera)
+            main.lvCamList.Items(0).Selected = True
+            Click(main.btnDeleteCamera)
+            Click(main.cmdAudio)
+            Assert.True(CamInfo(1).IsListen And main.Cam(1).FocusCamera)
+            Click(main.cmdViewModeFull)
+            Pump(300)
+            Assert.True(main.Cam(1).FocusCamera)
+        Finally
+            UV.My.MyProject.Forms.frmFullScreen = Nothing
+            StopMain()
+            first.Stop()
+            camera.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheNinthCamerasMotionRecordingOutlastsASecond()
+        Dim camera = StartCamera("Ninth")
+        Try
+            Dim others = Enumerable.Range(1, 8).Select(Function(i) New CameraServer With {.Port = i, .Name = "Cam" & i.ToString()})
+            Dim main = StartMain(cameraIni:=Profile(others.Concat({camera}).ToArray()) & PasteString("MotionRecording", 2, "True"))
+            camera.Motion = True
+            Assert.True(Pump(15000, Function() CamInfo(8).IsMotionRecord))
+            Assert.False(Pump(1800, Function() Not CamInfo(8).IsMotionRecord))
+        Finally
+            StopMain()
+            camera.Stop()
+        End Try
+    End Sub
 End Class

@@ -181,4 +181,60 @@ Public Class RecordTests
             StopMain()
         End Try
     End Sub
+    <Fact>
+    Public Sub AScheduleOnAFullFolderRecordsNothingAndSaysSoOnItsOwnRow()
+        Dim cameras = {New CameraServer With {.Port = 1, .Name = "Active"}, New CameraServer With {.Port = 2, .Name = "Full"}}
+        Dim main = StartMain(cameraIni:=Profile(cameras) & PasteString("TotalDatesSch", 0, "1") &
+                             PasteString("DatesSchStart0", 1, Date.Now.AddSeconds(2).ToString()) & PasteString("DatesSchStop0", 1, Date.Now.AddHours(1).ToString()))
+        Try
+            Fill(CameraFolder(cameras(1), "NormalRecordingFile"), 1, 1100, 0)
+            Assert.True(Pump(8000, Function() main.lvAllCameraStatus.Items(1).SubItems(4).Text = "Disk full"))
+            Pump(1500)
+            Assert.False(CamInfo(1).IsScheduleRecord)
+            Assert.Equal("", main.lvAllCameraStatus.Items(0).SubItems(4).Text)
+        Finally
+            StopMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ARecycleSizeTheDiskCannotHoldIsRefusedAndTheOldOneKept()
+        Dim main = StartMain(cameraIni:=Profile(Enumerable.Range(1, 4).Select(Function(i) New CameraServer With {.Port = i, .Name = "Cam" & i.ToString()}).ToArray()))
+        Try
+            Click(main.cmdSetting)
+            main.tvSetting.SelectedNode = main.tvSetting.Nodes(1)
+            main.nudRecycleSize.Value = 100000
+            Assert.Equal({m_sMessage(14)}, Answering(Sub() Click(main.btnApplyRecording)))
+            Assert.Equal(1000, SysInfo.RecycleSize)
+            Assert.Equal(1000, main.nudRecycleSize.Value)
+        Finally
+            StopMain()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheScheduleTabsShowTheChosenCamerasSchedule()
+        Dim main = StartMain()
+        Try
+            Click(main.cmdSetting)
+            main.tvSetting.SelectedNode = main.tvSetting.Nodes(1).Nodes(0)
+            main.tabSchedule.SelectedIndex = 1
+            main.tabSchedule.SelectedIndex = 0
+            StopMain()
+
+            Dim cameras = {"A", "B", "C"}.Select(Function(name, i) New CameraServer With {.Port = i + 1, .Name = name}).ToArray()
+            main = StartMain(cameraIni:=Profile(cameras).Replace("[Camera2]", PasteString("TotalDatesSch", 0, "1") &
+                             PasteString("DatesSchStart0", 1, Date.Now.AddDays(1).ToString()) & PasteString("DatesSchStop0", 1, Date.Now.AddDays(2).ToString()) & "[Camera2]"))
+            main.lvCamList.Items(0).Selected = True
+            Click(main.btnDeleteCamera)
+            Click(main.cmdSetting)
+            main.tvSetting.SelectedNode = main.tvSetting.Nodes(1).Nodes(0)
+            Assert.Equal(1, main.lvDatesSchedule.Items.Count)
+            main.tabSchedule.SelectedIndex = 1
+            main.tabSchedule.SelectedIndex = 0
+            Assert.Equal(1, main.lvDatesSchedule.Items.Count)
+        Finally
+            StopMain()
+        End Try
+    End Sub
 End Class

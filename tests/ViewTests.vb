@@ -212,4 +212,21 @@ Public Class ViewTests
             StopMain()
         End Try
     End Sub
+    <Fact>
+    Public Sub AScanAfterADeleteMakesTheScannedCameraActive()
+        Dim main = StartWith(3, PasteString("ScanDelay", 0, "2"))
+        Try
+            main.lvCamList.Items(0).Selected = True
+            Click(main.btnDeleteCamera)
+            main.lvAllCameraStatus.Items(0).Selected = True
+            Click(main.cmdScan)
+            Assert.Equal(1, SysInfo.ActiveCam)
+            Click(main.cmdViewModeFull)
+            Assert.True(Pump(3000, Function() SysInfo.ScanIndex = 1))
+            Assert.Equal(2, SysInfo.ActiveCam)
+        Finally
+            UV.My.MyProject.Forms.frmFullScreen = Nothing
+            StopMain()
+        End Try
+    End Sub
 End Class
