@@ -351,7 +351,7 @@ Partial Public Class frmMain
                     ' IsShowMotionText is not reset here. While it stays set, every later tick
                     ' clears the cell and stops the sound again.
                     PutStatusText(i, "Motion", "Off")
-                    If SysInfo.ActiveCam = i Then StopMusicFile(i)
+                    If SysInfo.ActiveCam = m_iCamNo(i) Then StopMusicFile(m_iCamNo(i))
                 End If
             End If
         Next
