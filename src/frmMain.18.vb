@@ -106,17 +106,18 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub tmrUIRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrUIRefresh.Tick
         Static bSecondPass As Boolean
-        panelLogo.Refresh()
-        panelControl.Refresh()
-        panellViewSelection.Refresh()
-        panelCamera.Refresh()
-        panelSystem.Refresh()
-        panelPT.Refresh()
-        bSecondPass = Not bSecondPass
-        If bSecondPass Then
+        If Not bSecondPass Then
+            panelLogo.Refresh()
+            panelControl.Refresh()
+            panellViewSelection.Refresh()
+            panelCamera.Refresh()
+            panelSystem.Refresh()
+            panelPT.Refresh()
+            bSecondPass = True
             tmrUIRefresh.Interval = 2000
             Exit Sub
         End If
+        bSecondPass = False
         tmrUIRefresh.Interval = 500
         panelLogo.Refresh()
         panelControl.Refresh()
