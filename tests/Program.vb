@@ -27,6 +27,11 @@ Public Module Program
         Return main
     End Function
 
+    ''' <summary>A main window on a profile of count cameras that nothing answers.</summary>
+    Public Function StartWith(ByVal count As Integer, Optional ByVal systemIni As String = "") As frmMain
+        Return StartMain(systemIni, Profile(Enumerable.Range(1, count).Select(Function(i) New CameraServer With {.Port = i, .Name = "Cam" & i.ToString()}).ToArray()))
+    End Function
+
     ''' <summary>Closes the main window and clears the program's shared state.</summary>
     Public Sub StopMain()
         If UV.My.MyProject.Forms.m_frmMain IsNot Nothing Then

@@ -199,7 +199,7 @@ Public Class RecordTests
 
     <Fact>
     Public Sub ARecycleSizeTheDiskCannotHoldIsRefusedAndTheOldOneKept()
-        Dim main = StartMain(cameraIni:=Profile(Enumerable.Range(1, 4).Select(Function(i) New CameraServer With {.Port = i, .Name = "Cam" & i.ToString()}).ToArray()))
+        Dim main = StartWith(4)
         Try
             Click(main.cmdSetting)
             main.tvSetting.SelectedNode = main.tvSetting.Nodes(1)

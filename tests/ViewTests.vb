@@ -1,11 +1,4 @@
-Imports Camera
-
 Public Class ViewTests
-    ''' <summary>A main window on a profile of count cameras that nothing answers.</summary>
-    Private Shared Function StartWith(ByVal count As Integer, Optional ByVal systemIni As String = "") As frmMain
-        Return StartMain(systemIni, Profile(Enumerable.Range(1, count).Select(Function(i) New CameraServer With {.Port = i, .Name = "Cam" & i.ToString()}).ToArray()))
-    End Function
-
     Private Shared Function Shown(ByVal main As frmMain) As List(Of Panel)
         Return main.Cambg.Where(Function(panel) panel.Visible).ToList()
     End Function
