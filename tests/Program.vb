@@ -126,12 +126,12 @@ Public Module Program
         Return seen
     End Function
 
-    Private m_NextPort As Integer = 8000 + (Process.GetCurrentProcess().Id Mod 50) * 2
+    Private m_NextPort As Integer = (Process.GetCurrentProcess().Id Mod 50) * 2
 
-    ''' <summary>A camera stand-in on a free port of the device search's range.</summary>
+    ''' <summary>A camera stand-in on a free port of the device search's range, 8000-8099.</summary>
     Public Function StartCamera(ByVal name As String, Optional ByVal password As String = "admin") As CameraServer
         Do
-            Dim port As Integer = m_NextPort
+            Dim port As Integer = 8000 + m_NextPort Mod 100
             m_NextPort += 1
             Try
                 Dim http As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, port)
