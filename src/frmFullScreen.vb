@@ -20,14 +20,14 @@ Public Class frmFullScreen
         '-----------------------------------
         Dim bRetval As Boolean            'if success?
         Dim lMon As Integer               'monitor id
-        Dim uWorkArea As MONERRSTRUCT     'monitor info
+        Dim uWorkArea As MONITORINFO     'monitor info
         ' m_bFirst makes the window fit the monitor only once per showing. Escape and Return set
         ' it back to True, so the next showing measures the monitor again.
         If m_bFirst Then
             m_bFirst = False
 
             ' get the current monitor
-            lMon = MonitorFromWindow(frmMain.Handle, 2)
+            lMon = MonitorFromWindow(frmMain.Handle, MONITOR_DEFAULTTONEAREST)
 
 
             ' get the monitor info

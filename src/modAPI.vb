@@ -19,7 +19,7 @@ Module modAPI
     Public Declare Function GetWindowRect Lib "user32" (ByVal hwnd As Integer, ByRef lpRect As Rect) As Integer
 
 	''' <summary>
-	''' Four 32-bit fields in RECT order; GetWindowRect and MONERRSTRUCT depend on this exact
+	''' Four 32-bit fields in RECT order; GetWindowRect and MONITORINFO depend on this exact
 	''' layout.
 	''' </summary>
 	Public Structure Rect
@@ -40,7 +40,7 @@ Module modAPI
     ''' <summary>
     ''' Set cbSize to the structure's size before calling, or GetMonitorInfo fails.
     ''' </summary>
-    Public Function GetMonitorInfo(ByVal hMonitor As Integer, ByRef lpmi As MONERRSTRUCT) As Boolean
+    Public Function GetMonitorInfo(ByVal hMonitor As Integer, ByRef lpmi As MONITORINFO) As Boolean
         If hMonitor < 1 Or hMonitor > Screen.AllScreens.Length Then Return False
         Dim rcBounds As Rectangle = Screen.AllScreens(hMonitor - 1).Bounds
         Dim rcWork As Rectangle = Screen.AllScreens(hMonitor - 1).WorkingArea
@@ -59,7 +59,7 @@ Module modAPI
 	''' A window lying off every screen still maps to the closest monitor.
 	''' </summary>
 	Public Const MONITOR_DEFAULTTONEAREST As Integer = &H2
-	Public Structure MONERRSTRUCT
+	Public Structure MONITORINFO
 		Dim cbSize As Integer
 		Dim rcMonitor As Rect
 		Dim rcWork As Rect
