@@ -27,86 +27,86 @@ Partial Public Class frmMain
         '读取UI字幕文件要处理
         If SysInfo.ReadUIFile Then
             Select Case obj.Name
-                Case "cmdSetting"
-                    nIndex = 0
-                Case "cmdPlay"
-                    nIndex = 1
-                Case "cmdLock"
-                    nIndex = 2
-                Case "cmdViewMode1"
-                    nIndex = 3
-                Case "cmdViewMode4"
-                    nIndex = 4
-                Case "cmdViewMode9"
-                    nIndex = 5
-                Case "cmdViewMode16"
-                    nIndex = 6
-                Case "cmdViewModeFull"
-                    nIndex = 7
-                Case "cmdScan"
-                    nIndex = 8
-                Case "cmdPrev"
-                    nIndex = 9
-                Case "cmdNext"
-                    nIndex = 10
-                Case "cmdAudio"
-                    nIndex = 11
-                Case "cmdTalk"
-                    nIndex = 12
-                Case "cmdSnapshot"
-                    nIndex = 13
+                Case NAME_OF_cmdSetting
+                    nIndex = NUMBER_OF_cmdSetting
+                Case NAME_OF_cmdPlay
+                    nIndex = NUMBER_OF_cmdPlay
+                Case NAME_OF_cmdLock
+                    nIndex = NUMBER_OF_cmdLock
+                Case NAME_OF_cmdViewMode1
+                    nIndex = NUMBER_OF_cmdViewMode1
+                Case NAME_OF_cmdViewMode4
+                    nIndex = NUMBER_OF_cmdViewMode4
+                Case NAME_OF_cmdViewMode9
+                    nIndex = NUMBER_OF_cmdViewMode9
+                Case NAME_OF_cmdViewMode16
+                    nIndex = NUMBER_OF_cmdViewMode16
+                Case NAME_OF_cmdViewModeFull
+                    nIndex = NUMBER_OF_cmdViewModeFull
+                Case NAME_OF_cmdScan
+                    nIndex = NUMBER_OF_cmdScan
+                Case NAME_OF_cmdPrev
+                    nIndex = NUMBER_OF_cmdPrev
+                Case NAME_OF_cmdNext
+                    nIndex = NUMBER_OF_cmdNext
+                Case NAME_OF_cmdAudio
+                    nIndex = NUMBER_OF_cmdAudio
+                Case NAME_OF_cmdTalk
+                    nIndex = NUMBER_OF_cmdTalk
+                Case NAME_OF_cmdSnapshot
+                    nIndex = NUMBER_OF_cmdSnapshot
                 ' This button has no model check here. The built-in branch draws it only for NC
                 ' Monitor JP.
-                Case "cmdAllSnapshot"
-                    nIndex = 14
-                Case "cmdRecord"
-                    nIndex = 15
+                Case NAME_OF_cmdAllSnapshot
+                    nIndex = NUMBER_OF_cmdAllSnapshot
+                Case NAME_OF_cmdRecord
+                    nIndex = NUMBER_OF_cmdRecord
                 ' Both all-record buttons share index 16, so they use the same 116 files and the
                 ' same colour key. Unlike the built-in branch, SysInfo.IsAllRecord does not switch
                 ' them to 129 here.
-                Case "cmdAllRecord", "cmdAllRecordC"
-                    nIndex = 16
-                Case "cmdLeft"
-                    nIndex = 17
-                Case "cmdHome"
-                    nIndex = 18
-                Case "cmdTop"
-                    nIndex = 19
-                Case "cmdBottom"
-                    nIndex = 20
-                Case "cmdRight"
-                    nIndex = 21
-                Case "cmdSwing"
-                    nIndex = 22
-                Case "cmdTriggerOut"
-                    nIndex = 23
+                Case NAME_OF_cmdAllRecord, NAME_OF_cmdAllRecordC
+                    nIndex = NUMBER_OF_cmdAllRecord
+                Case NAME_OF_cmdLeft
+                    nIndex = NUMBER_OF_cmdLeft
+                Case NAME_OF_cmdHome
+                    nIndex = NUMBER_OF_cmdHome
+                Case NAME_OF_cmdTop
+                    nIndex = NUMBER_OF_cmdTop
+                Case NAME_OF_cmdBottom
+                    nIndex = NUMBER_OF_cmdBottom
+                Case NAME_OF_cmdRight
+                    nIndex = NUMBER_OF_cmdRight
+                Case NAME_OF_cmdSwing
+                    nIndex = NUMBER_OF_cmdSwing
+                Case NAME_OF_cmdTriggerOut
+                    nIndex = NUMBER_OF_cmdTriggerOut
                     ' For NC Monitor JP this button and the five below it return False before any
                     ' file is looked up, so a skin file for them is never loaded for that model.
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     End If
-                Case "cmdLeftTop"
-                    nIndex = 24
+                Case NAME_OF_cmdLeftTop
+                    nIndex = NUMBER_OF_cmdLeftTop
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     End If
-                Case "cmdLeftBottom"
-                    nIndex = 25
+                Case NAME_OF_cmdLeftBottom
+                    nIndex = NUMBER_OF_cmdLeftBottom
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     End If
-                Case "cmdRightTop"
-                    nIndex = 26
+                Case NAME_OF_cmdRightTop
+                    nIndex = NUMBER_OF_cmdRightTop
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     End If
-                Case "cmdRightBottom"
-                    nIndex = 27
+                Case NAME_OF_cmdRightBottom
+                    nIndex = NUMBER_OF_cmdRightBottom
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     End If
-                Case "cmdZOOM"
-                    nIndex = 28
+                Case NAME_OF_cmdZOOM
+                    nIndex = NUMBER_OF_cmdZOOM
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     End If
@@ -121,17 +121,17 @@ Partial Public Class frmMain
             ' There is no Case Else, so a style outside 0 to 4 builds no path here. The built-in
             ' branch draws the gray image for such styles.
             Select Case nStyle
-                Case 0
+                Case BTN_UP
                     ' ToString of a non-negative Integer has no spaces, so Trim leaves a value
                     ' such as "105" unchanged.
                     strFileName = My.Application.Info.DirectoryPath & "\ui\" & Trim(nID.ToString) & "-up.bmp"
-                Case 1
+                Case BTN_OVER
                     strFileName = My.Application.Info.DirectoryPath & "\ui\" & Trim(nID.ToString) & "-over.bmp"
-                Case 2
+                Case BTN_DOWN
                     strFileName = My.Application.Info.DirectoryPath & "\ui\" & Trim(nID.ToString) & "-down.bmp"
-                Case 3
+                Case BTN_DOWNOVER
                     strFileName = My.Application.Info.DirectoryPath & "\ui\" & Trim(nID.ToString) & "-downover.bmp"
-                Case 4
+                Case BTN_GRAY
                     strFileName = My.Application.Info.DirectoryPath & "\ui\" & Trim(nID.ToString) & "-gray.bmp"
             End Select
 
@@ -167,214 +167,214 @@ Partial Public Class frmMain
             ' order, plus _129 for the all-record buttons. In this branch, False comes only from
             ' an unknown name or a model-specific exclusion.
             Select Case obj.Name
-                Case "cmdSetting"
+                Case NAME_OF_cmdSetting
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._100_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._100_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._100_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._100_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._100_gray
                         ' Any style other than 0 to 4, including a negative one, draws the gray
                         ' image. Every button below repeats this default.
                         Case Else
                             obj.Image = My.Resources._100_gray
                     End Select
-                Case "cmdPlay"
+                Case NAME_OF_cmdPlay
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._101_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._101_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._101_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._101_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._101_gray
                         Case Else
                             obj.Image = My.Resources._101_gray
                     End Select
-                Case "cmdLock"
+                Case NAME_OF_cmdLock
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._102_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._102_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._102_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._102_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._102_gray
                         Case Else
                             obj.Image = My.Resources._102_gray
                     End Select
-                Case "cmdViewMode1"
+                Case NAME_OF_cmdViewMode1
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._103_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._103_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._103_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._103_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._103_gray
                         Case Else
                             obj.Image = My.Resources._103_gray
                     End Select
-                Case "cmdViewMode4"
+                Case NAME_OF_cmdViewMode4
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._104_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._104_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._104_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._104_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._104_gray
                         Case Else
                             obj.Image = My.Resources._104_gray
                     End Select
-                Case "cmdViewMode9"
+                Case NAME_OF_cmdViewMode9
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._105_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._105_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._105_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._105_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._105_gray
                         Case Else
                             obj.Image = My.Resources._105_gray
                     End Select
-                Case "cmdViewMode16"
+                Case NAME_OF_cmdViewMode16
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._106_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._106_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._106_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._106_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._106_gray
                         Case Else
                             obj.Image = My.Resources._106_gray
                     End Select
-                Case "cmdViewModeFull"
+                Case NAME_OF_cmdViewModeFull
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._107_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._107_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._107_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._107_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._107_gray
                         Case Else
                             obj.Image = My.Resources._107_gray
                     End Select
-                Case "cmdScan"
+                Case NAME_OF_cmdScan
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._108_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._108_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._108_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._108_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._108_gray
                         Case Else
                             obj.Image = My.Resources._108_gray
                     End Select
-                Case "cmdPrev"
+                Case NAME_OF_cmdPrev
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._109_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._109_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._109_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._109_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._109_gray
                         Case Else
                             obj.Image = My.Resources._109_gray
                     End Select
-                Case "cmdNext"
+                Case NAME_OF_cmdNext
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._110_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._110_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._110_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._110_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._110_gray
                         Case Else
                             obj.Image = My.Resources._110_gray
                     End Select
-                Case "cmdAudio"
+                Case NAME_OF_cmdAudio
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._111_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._111_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._111_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._111_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._111_gray
                         Case Else
                             obj.Image = My.Resources._111_gray
                     End Select
-                Case "cmdTalk"
+                Case NAME_OF_cmdTalk
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._112_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._112_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._112_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._112_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._112_gray
                         Case Else
                             obj.Image = My.Resources._112_gray
                     End Select
-                Case "cmdSnapshot"
+                Case NAME_OF_cmdSnapshot
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._113_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._113_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._113_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._113_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._113_gray
                         Case Else
                             obj.Image = My.Resources._113_gray
@@ -382,18 +382,18 @@ Partial Public Class frmMain
                 ' This reverses the pattern of the other model-specific buttons. The snapshot-all
                 ' image is drawn only for NC Monitor JP, and every other model gets False. The
                 ' skin branch loads image 114 for all models.
-                Case "cmdAllSnapshot"
+                Case NAME_OF_cmdAllSnapshot
                     If OEM_MODEL = "NC Monitor JP" Then
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._114_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._114_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._114_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._114_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._114_gray
                             Case Else
                                 obj.Image = My.Resources._114_gray
@@ -401,36 +401,36 @@ Partial Public Class frmMain
                     Else
                         Return False
                     End If
-                Case "cmdRecord"
+                Case NAME_OF_cmdRecord
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._115_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._115_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._115_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._115_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._115_gray
                         Case Else
                             obj.Image = My.Resources._115_gray
                     End Select
-                Case "cmdAllRecord"
+                Case NAME_OF_cmdAllRecord
                     ' For NC Monitor JP both all-record buttons always show image 116. Other
                     ' models show 129 while SysInfo.IsAllRecord is set. The picture follows that
                     ' flag only when this method runs again after the flag changes.
                     If OEM_MODEL = "NC Monitor JP" Then
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._116_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._116_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._116_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._116_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._116_gray
                             Case Else
                                 obj.Image = My.Resources._116_gray
@@ -438,30 +438,30 @@ Partial Public Class frmMain
                     Else
                         If SysInfo.IsAllRecord Then
                             Select Case nStyle
-                                Case 0
+                                Case BTN_UP
                                     obj.Image = My.Resources._129_up
-                                Case 1
+                                Case BTN_OVER
                                     obj.Image = My.Resources._129_over
-                                Case 2
+                                Case BTN_DOWN
                                     obj.Image = My.Resources._129_down
-                                Case 3
+                                Case BTN_DOWNOVER
                                     obj.Image = My.Resources._129_downover
-                                Case 4
+                                Case BTN_GRAY
                                     obj.Image = My.Resources._129_gray
                                 Case Else
                                     obj.Image = My.Resources._129_gray
                             End Select
                         Else
                             Select Case nStyle
-                                Case 0
+                                Case BTN_UP
                                     obj.Image = My.Resources._116_up
-                                Case 1
+                                Case BTN_OVER
                                     obj.Image = My.Resources._116_over
-                                Case 2
+                                Case BTN_DOWN
                                     obj.Image = My.Resources._116_down
-                                Case 3
+                                Case BTN_DOWNOVER
                                     obj.Image = My.Resources._116_downover
-                                Case 4
+                                Case BTN_GRAY
                                     obj.Image = My.Resources._116_gray
                                 Case Else
                                     obj.Image = My.Resources._116_gray
@@ -470,18 +470,18 @@ Partial Public Class frmMain
                     End If
                 ' This uses the same images and rules as cmdAllRecord. Keep the two cases in step
                 ' with each other and with the shared index 16 in the skin branch.
-                Case "cmdAllRecordC"
+                Case NAME_OF_cmdAllRecordC
                     If OEM_MODEL = "NC Monitor JP" Then
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._116_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._116_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._116_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._116_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._116_gray
                             Case Else
                                 obj.Image = My.Resources._116_gray
@@ -489,127 +489,127 @@ Partial Public Class frmMain
                     Else
                         If SysInfo.IsAllRecord Then
                             Select Case nStyle
-                                Case 0
+                                Case BTN_UP
                                     obj.Image = My.Resources._129_up
-                                Case 1
+                                Case BTN_OVER
                                     obj.Image = My.Resources._129_over
-                                Case 2
+                                Case BTN_DOWN
                                     obj.Image = My.Resources._129_down
-                                Case 3
+                                Case BTN_DOWNOVER
                                     obj.Image = My.Resources._129_downover
-                                Case 4
+                                Case BTN_GRAY
                                     obj.Image = My.Resources._129_gray
                                 Case Else
                                     obj.Image = My.Resources._129_gray
                             End Select
                         Else
                             Select Case nStyle
-                                Case 0
+                                Case BTN_UP
                                     obj.Image = My.Resources._116_up
-                                Case 1
+                                Case BTN_OVER
                                     obj.Image = My.Resources._116_over
-                                Case 2
+                                Case BTN_DOWN
                                     obj.Image = My.Resources._116_down
-                                Case 3
+                                Case BTN_DOWNOVER
                                     obj.Image = My.Resources._116_downover
-                                Case 4
+                                Case BTN_GRAY
                                     obj.Image = My.Resources._116_gray
                                 Case Else
                                     obj.Image = My.Resources._116_gray
                             End Select
                         End If
                     End If
-                Case "cmdLeft"
+                Case NAME_OF_cmdLeft
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._117_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._117_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._117_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._117_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._117_gray
                         Case Else
                             obj.Image = My.Resources._117_gray
                     End Select
-                Case "cmdHome"
+                Case NAME_OF_cmdHome
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._118_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._118_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._118_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._118_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._118_gray
                         Case Else
                             obj.Image = My.Resources._118_gray
                     End Select
-                Case "cmdTop"
+                Case NAME_OF_cmdTop
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._119_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._119_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._119_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._119_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._119_gray
                         Case Else
                             obj.Image = My.Resources._119_gray
                     End Select
-                Case "cmdBottom"
+                Case NAME_OF_cmdBottom
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._120_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._120_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._120_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._120_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._120_gray
                         Case Else
                             obj.Image = My.Resources._120_gray
                     End Select
-                Case "cmdRight"
+                Case NAME_OF_cmdRight
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._121_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._121_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._121_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._121_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._121_gray
                         Case Else
                             obj.Image = My.Resources._121_gray
                     End Select
-                Case "cmdSwing"
+                Case NAME_OF_cmdSwing
                     Select Case nStyle
-                        Case 0
+                        Case BTN_UP
                             obj.Image = My.Resources._122_up
-                        Case 1
+                        Case BTN_OVER
                             obj.Image = My.Resources._122_over
-                        Case 2
+                        Case BTN_DOWN
                             obj.Image = My.Resources._122_down
-                        Case 3
+                        Case BTN_DOWNOVER
                             obj.Image = My.Resources._122_downover
-                        Case 4
+                        Case BTN_GRAY
                             obj.Image = My.Resources._122_gray
                         Case Else
                             obj.Image = My.Resources._122_gray
                     End Select
-                Case "cmdTriggerOut"
+                Case NAME_OF_cmdTriggerOut
                     ' These are the same six buttons the skin branch excludes for NC Monitor JP.
                     ' Both lists must name the same buttons, or the model will show different
                     ' toolbars depending on ReadUIFile.
@@ -617,110 +617,110 @@ Partial Public Class frmMain
                         Return False
                     Else
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._123_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._123_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._123_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._123_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._123_gray
                             Case Else
                                 obj.Image = My.Resources._123_gray
                         End Select
                     End If
-                Case "cmdLeftTop"
+                Case NAME_OF_cmdLeftTop
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     Else
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._124_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._124_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._124_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._124_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._124_gray
                             Case Else
                                 obj.Image = My.Resources._124_gray
                         End Select
                     End If
-                Case "cmdLeftBottom"
+                Case NAME_OF_cmdLeftBottom
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     Else
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._125_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._125_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._125_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._125_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._125_gray
                             Case Else
                                 obj.Image = My.Resources._125_gray
                         End Select
                     End If
-                Case "cmdRightTop"
+                Case NAME_OF_cmdRightTop
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     Else
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._126_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._126_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._126_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._126_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._126_gray
                             Case Else
                                 obj.Image = My.Resources._126_gray
                         End Select
                     End If
-                Case "cmdRightBottom"
+                Case NAME_OF_cmdRightBottom
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     Else
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._127_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._127_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._127_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._127_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._127_gray
                             Case Else
                                 obj.Image = My.Resources._127_gray
                         End Select
                     End If
-                Case "cmdZOOM"
+                Case NAME_OF_cmdZOOM
                     If OEM_MODEL = "NC Monitor JP" Then
                         Return False
                     Else
                         Select Case nStyle
-                            Case 0
+                            Case BTN_UP
                                 obj.Image = My.Resources._128_up
-                            Case 1
+                            Case BTN_OVER
                                 obj.Image = My.Resources._128_over
-                            Case 2
+                            Case BTN_DOWN
                                 obj.Image = My.Resources._128_down
-                            Case 3
+                            Case BTN_DOWNOVER
                                 obj.Image = My.Resources._128_downover
-                            Case 4
+                            Case BTN_GRAY
                                 obj.Image = My.Resources._128_gray
                             Case Else
                                 obj.Image = My.Resources._128_gray

@@ -21,7 +21,7 @@ Partial Public Class frmMain
                 ' still set. The scan below clears that flag and resets its button only when no
                 ' assigned camera in the m_iCamNo order is still recording.
                 CamStopRecord(SysInfo.ActiveCam, 0, 0, 0)
-                HandleBtnBitmap(cmdRecord, 1)
+                HandleBtnBitmap(cmdRecord, BTN_OVER)
 
                 bHavRecord = False
                 If SysInfo.IsAllRecord Then
@@ -36,7 +36,7 @@ Partial Public Class frmMain
 
                     If Not bHavRecord Then
                         SysInfo.IsAllRecord = False
-                        HandleBtnBitmap(cmdAllRecord, 0)
+                        HandleBtnBitmap(cmdAllRecord, BTN_UP)
                     End If
                 End If
 
@@ -49,12 +49,12 @@ Partial Public Class frmMain
                     If CamInfo(SysInfo.ActiveCam).EnableRecycle Then
                         If DoRecycle(SysInfo.ActiveCam, 0) Then
                             CamStartRecord(SysInfo.ActiveCam, 0, 0, 0)
-                            HandleBtnBitmap(cmdRecord, 3)
+                            HandleBtnBitmap(cmdRecord, BTN_DOWNOVER)
                         End If
                     Else
                         If CheckOneCameraFolderSpace(SysInfo.ActiveCam) > 0 Then
                             CamStartRecord(SysInfo.ActiveCam, 0, 0, 0)
-                            HandleBtnBitmap(cmdRecord, 3)
+                            HandleBtnBitmap(cmdRecord, BTN_DOWNOVER)
                         End If
                     End If
                 Else
@@ -74,7 +74,7 @@ Partial Public Class frmMain
         ' MouseDown and MouseUp here only apply the blocked look; hover, leave and click set the
         ' others.
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdRecord, 4)
+            HandleBtnBitmap(cmdRecord, BTN_GRAY)
             Exit Sub
         End If
 
@@ -83,35 +83,35 @@ Partial Public Class frmMain
     Private Sub cmdRecord_MouseHover(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdRecord.MouseHover
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdRecord, 4)
+            HandleBtnBitmap(cmdRecord, BTN_GRAY)
             Exit Sub
         End If
 
         If CamInfo(SysInfo.ActiveCam).IsRecord Then
-            HandleBtnBitmap(cmdRecord, 3)
+            HandleBtnBitmap(cmdRecord, BTN_DOWNOVER)
         Else
-            HandleBtnBitmap(cmdRecord, 1)
+            HandleBtnBitmap(cmdRecord, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdRecord_MouseLeave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdRecord.MouseLeave
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdRecord, 4)
+            HandleBtnBitmap(cmdRecord, BTN_GRAY)
             Exit Sub
         End If
 
         If CamInfo(SysInfo.ActiveCam).IsRecord Then
-            HandleBtnBitmap(cmdRecord, 2)
+            HandleBtnBitmap(cmdRecord, BTN_DOWN)
         Else
-            HandleBtnBitmap(cmdRecord, 0)
+            HandleBtnBitmap(cmdRecord, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdRecord_MouseUp(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdRecord.MouseUp
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdRecord, 4)
+            HandleBtnBitmap(cmdRecord, BTN_GRAY)
             Exit Sub
         End If
 
@@ -145,42 +145,42 @@ Partial Public Class frmMain
     Private Sub cmdTriggerOut_MouseDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdTriggerOut.MouseDown
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportTriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 4)
+            HandleBtnBitmap(cmdTriggerOut, BTN_GRAY)
             Exit Sub
         End If
 
         If CamInfo(SysInfo.ActiveCam).TriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 3)
+            HandleBtnBitmap(cmdTriggerOut, BTN_DOWNOVER)
         Else
-            HandleBtnBitmap(cmdTriggerOut, 1)
+            HandleBtnBitmap(cmdTriggerOut, BTN_OVER)
         End If
 
     End Sub
 
     Private Sub cmdTriggerOut_MouseHover(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdTriggerOut.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportTriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 4)
+            HandleBtnBitmap(cmdTriggerOut, BTN_GRAY)
             Exit Sub
         End If
 
         If CamInfo(SysInfo.ActiveCam).TriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 3)
+            HandleBtnBitmap(cmdTriggerOut, BTN_DOWNOVER)
         Else
-            HandleBtnBitmap(cmdTriggerOut, 1)
+            HandleBtnBitmap(cmdTriggerOut, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdTriggerOut_MouseLeave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles cmdTriggerOut.MouseLeave
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportTriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 4)
+            HandleBtnBitmap(cmdTriggerOut, BTN_GRAY)
             Exit Sub
         End If
 
         If CamInfo(SysInfo.ActiveCam).TriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 2)
+            HandleBtnBitmap(cmdTriggerOut, BTN_DOWN)
         Else
-            HandleBtnBitmap(cmdTriggerOut, 0)
+            HandleBtnBitmap(cmdTriggerOut, BTN_UP)
         End If
 
     End Sub
@@ -188,14 +188,14 @@ Partial Public Class frmMain
     Private Sub cmdTriggerOut_MouseUp(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles cmdTriggerOut.MouseUp
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportTriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 4)
+            HandleBtnBitmap(cmdTriggerOut, BTN_GRAY)
             Exit Sub
         End If
 
         If CamInfo(SysInfo.ActiveCam).TriggerOut Then
-            HandleBtnBitmap(cmdTriggerOut, 3)
+            HandleBtnBitmap(cmdTriggerOut, BTN_DOWNOVER)
         Else
-            HandleBtnBitmap(cmdTriggerOut, 1)
+            HandleBtnBitmap(cmdTriggerOut, BTN_OVER)
         End If
 
     End Sub
@@ -218,11 +218,11 @@ Partial Public Class frmMain
                                 ' While listening is on, FocusCamera is held True on the same
                                 ' control, and turning listening off sets it back to False.
                                 Cam(SysInfo.ActiveCam).FocusCamera = False
-                                HandleBtnBitmap(cmdAudio, 1)
+                                HandleBtnBitmap(cmdAudio, BTN_OVER)
                             Else
                                 CamInfo(SysInfo.ActiveCam).IsListen = True
                                 Cam(SysInfo.ActiveCam).FocusCamera = True
-                                HandleBtnBitmap(cmdAudio, 3)
+                                HandleBtnBitmap(cmdAudio, BTN_DOWNOVER)
                             End If
                         End If
                     End If
@@ -237,7 +237,7 @@ Partial Public Class frmMain
         ' bitmap unchanged rather than showing the blocked look.
         If CamInfo(SysInfo.ActiveCam).SupportListen And CamInfo(SysInfo.ActiveCam).Audio Then
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdAudio, 4)
+                HandleBtnBitmap(cmdAudio, BTN_GRAY)
                 Exit Sub
             End If
 
@@ -249,14 +249,14 @@ Partial Public Class frmMain
 
         If CamInfo(SysInfo.ActiveCam).SupportListen And CamInfo(SysInfo.ActiveCam).Audio Then
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdAudio, 4)
+                HandleBtnBitmap(cmdAudio, BTN_GRAY)
                 Exit Sub
             End If
 
             If CamInfo(SysInfo.ActiveCam).IsAssign And CamInfo(SysInfo.ActiveCam).IsListen Then
-                HandleBtnBitmap(cmdAudio, 3)
+                HandleBtnBitmap(cmdAudio, BTN_DOWNOVER)
             Else
-                HandleBtnBitmap(cmdAudio, 1)
+                HandleBtnBitmap(cmdAudio, BTN_OVER)
             End If
         End If
 
@@ -266,14 +266,14 @@ Partial Public Class frmMain
 
         If CamInfo(SysInfo.ActiveCam).SupportListen And CamInfo(SysInfo.ActiveCam).Audio Then
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdAudio, 4)
+                HandleBtnBitmap(cmdAudio, BTN_GRAY)
                 Exit Sub
             End If
 
             If CamInfo(SysInfo.ActiveCam).IsAssign And CamInfo(SysInfo.ActiveCam).IsListen Then
-                HandleBtnBitmap(cmdAudio, 2)
+                HandleBtnBitmap(cmdAudio, BTN_DOWN)
             Else
-                HandleBtnBitmap(cmdAudio, 0)
+                HandleBtnBitmap(cmdAudio, BTN_UP)
             End If
         End If
 
@@ -283,7 +283,7 @@ Partial Public Class frmMain
 
         If CamInfo(SysInfo.ActiveCam).SupportListen And CamInfo(SysInfo.ActiveCam).Audio Then
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdAudio, 4)
+                HandleBtnBitmap(cmdAudio, BTN_GRAY)
                 Exit Sub
             End If
         End If
@@ -318,7 +318,7 @@ Partial Public Class frmMain
 
             If Not bHaveRecord Then
                 SysInfo.IsAllRecord = False
-                HandleBtnBitmap(cmdAllRecord, 0)
+                HandleBtnBitmap(cmdAllRecord, BTN_UP)
             End If
         End If
 

@@ -39,7 +39,7 @@ Partial Public Class frmMain
                         CamInfo(iCam).IsRecord = False
                         CamInfo(iCam).IsScheduleRecord = False
                         If SysInfo.ActiveCam = iCam Then
-                            HandleBtnBitmap(cmdRecord, 0)
+                            HandleBtnBitmap(cmdRecord, BTN_UP)
                         End If
                     End If
                 Else
@@ -52,7 +52,7 @@ Partial Public Class frmMain
                         CamInfo(iCam).IsRecord = False
                         CamInfo(iCam).IsScheduleRecord = False
                         If SysInfo.ActiveCam = iCam Then
-                            HandleBtnBitmap(cmdRecord, 0)
+                            HandleBtnBitmap(cmdRecord, BTN_UP)
                         End If
                     End If
                 End If
@@ -83,7 +83,7 @@ Partial Public Class frmMain
                         CamInfo(iCam).IsRecord = False
                         CamInfo(iCam).IsScheduleRecord = False
                         If SysInfo.ActiveCam = iCam Then
-                            HandleBtnBitmap(cmdRecord, 0)
+                            HandleBtnBitmap(cmdRecord, BTN_UP)
                         End If
                     ElseIf p2 = 2 Then
                         HandleChangeFile(iCam, 0)

@@ -318,7 +318,7 @@ Partial Public Class frmMain
             ElseIf i = SysInfo.ViewMode Then
                 HandleBtnBitmap(picMode(i), BTN_DOWN)
             Else
-                HandleBtnBitmap(picMode(i), BTN_NORMAL)
+                HandleBtnBitmap(picMode(i), BTN_UP)
             End If
         Next
         cmdViewModeFull_MouseLeave(cmdViewModeFull, EventArgs.Empty)

@@ -722,34 +722,34 @@ Partial Public Class frmMain
         ' Every mouse handler shows state 4 while settings or lock mode is on, so the image does
         ' not react to the mouse in those modes.
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            HandleBtnBitmap(cmdViewMode1, 4)
+            HandleBtnBitmap(cmdViewMode1, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdViewMode1, 3)
+            HandleBtnBitmap(cmdViewMode1, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdViewMode1_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode1.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            HandleBtnBitmap(cmdViewMode1, 4)
+            HandleBtnBitmap(cmdViewMode1, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdViewMode1, 1)
+            HandleBtnBitmap(cmdViewMode1, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdViewMode1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode1.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            HandleBtnBitmap(cmdViewMode1, 4)
+            HandleBtnBitmap(cmdViewMode1, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdViewMode1, 0)
+            HandleBtnBitmap(cmdViewMode1, BTN_UP)
         End If
     End Sub
 
 
     Private Sub cmdViewMode1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewMode1.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            HandleBtnBitmap(cmdViewMode1, 4)
+            HandleBtnBitmap(cmdViewMode1, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdViewMode1, 0)
+            HandleBtnBitmap(cmdViewMode1, BTN_UP)
         End If
     End Sub
 

@@ -123,19 +123,19 @@ Partial Public Class frmMain
             Select Case SysInfo.ViewMode
                 Case VIEWMODE0
                     If SysInfo.CamCount > 1 Then
-                        HandleBtnBitmap(cmdPrev, BTN_HOVER)
+                        HandleBtnBitmap(cmdPrev, BTN_OVER)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
                 Case VIEWMODE1
                     If SysInfo.CamCount > 4 Then
-                        HandleBtnBitmap(cmdPrev, BTN_HOVER)
+                        HandleBtnBitmap(cmdPrev, BTN_OVER)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
                 Case VIEWMODE2
                     If SysInfo.CamCount > 9 Then
-                        HandleBtnBitmap(cmdPrev, BTN_HOVER)
+                        HandleBtnBitmap(cmdPrev, BTN_OVER)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
@@ -155,19 +155,19 @@ Partial Public Class frmMain
             Select Case SysInfo.ViewMode
                 Case VIEWMODE0
                     If SysInfo.CamCount > 1 Then
-                        HandleBtnBitmap(cmdPrev, BTN_NORMAL)
+                        HandleBtnBitmap(cmdPrev, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
                 Case VIEWMODE1
                     If SysInfo.CamCount > 4 Then
-                        HandleBtnBitmap(cmdPrev, BTN_NORMAL)
+                        HandleBtnBitmap(cmdPrev, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
                 Case VIEWMODE2
                     If SysInfo.CamCount > 9 Then
-                        HandleBtnBitmap(cmdPrev, BTN_NORMAL)
+                        HandleBtnBitmap(cmdPrev, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
@@ -184,19 +184,19 @@ Partial Public Class frmMain
             Select Case SysInfo.ViewMode
                 Case VIEWMODE0
                     If SysInfo.CamCount > 1 Then
-                        HandleBtnBitmap(cmdPrev, BTN_NORMAL)
+                        HandleBtnBitmap(cmdPrev, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
                 Case VIEWMODE1
                     If SysInfo.CamCount > 4 Then
-                        HandleBtnBitmap(cmdPrev, BTN_NORMAL)
+                        HandleBtnBitmap(cmdPrev, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
                 Case VIEWMODE2
                     If SysInfo.CamCount > 9 Then
-                        HandleBtnBitmap(cmdPrev, BTN_NORMAL)
+                        HandleBtnBitmap(cmdPrev, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdPrev, BTN_GRAY)
                     End If
@@ -314,19 +314,19 @@ Partial Public Class frmMain
             Select Case SysInfo.ViewMode
                 Case VIEWMODE0
                     If SysInfo.CamCount > 1 Then
-                        HandleBtnBitmap(cmdNext, BTN_HOVER)
+                        HandleBtnBitmap(cmdNext, BTN_OVER)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
                 Case VIEWMODE1
                     If SysInfo.CamCount > 4 Then
-                        HandleBtnBitmap(cmdNext, BTN_HOVER)
+                        HandleBtnBitmap(cmdNext, BTN_OVER)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
                 Case VIEWMODE2
                     If SysInfo.CamCount > 9 Then
-                        HandleBtnBitmap(cmdNext, BTN_HOVER)
+                        HandleBtnBitmap(cmdNext, BTN_OVER)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
@@ -342,19 +342,19 @@ Partial Public Class frmMain
             Select Case SysInfo.ViewMode
                 Case VIEWMODE0
                     If SysInfo.CamCount > 1 Then
-                        HandleBtnBitmap(cmdNext, BTN_NORMAL)
+                        HandleBtnBitmap(cmdNext, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
                 Case VIEWMODE1
                     If SysInfo.CamCount > 4 Then
-                        HandleBtnBitmap(cmdNext, BTN_NORMAL)
+                        HandleBtnBitmap(cmdNext, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
                 Case VIEWMODE2
                     If SysInfo.CamCount > 9 Then
-                        HandleBtnBitmap(cmdNext, BTN_NORMAL)
+                        HandleBtnBitmap(cmdNext, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
@@ -371,19 +371,19 @@ Partial Public Class frmMain
             Select Case SysInfo.ViewMode
                 Case VIEWMODE0
                     If SysInfo.CamCount > 1 Then
-                        HandleBtnBitmap(cmdNext, BTN_NORMAL)
+                        HandleBtnBitmap(cmdNext, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
                 Case VIEWMODE1
                     If SysInfo.CamCount > 4 Then
-                        HandleBtnBitmap(cmdNext, BTN_NORMAL)
+                        HandleBtnBitmap(cmdNext, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If
                 Case VIEWMODE2
                     If SysInfo.CamCount > 9 Then
-                        HandleBtnBitmap(cmdNext, BTN_NORMAL)
+                        HandleBtnBitmap(cmdNext, BTN_UP)
                     Else
                         HandleBtnBitmap(cmdNext, BTN_GRAY)
                     End If

@@ -19,9 +19,9 @@ Partial Public Class frmMain
         ' when CamCount is below 1, so ActiveCam must index CamInfo in every state. Change all
         ' copies of this test together, or the buttons will disagree about when they are disabled.
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftTop, 4)
+            HandleBtnBitmap(cmdLeftTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftTop, 3)
+            HandleBtnBitmap(cmdLeftTop, BTN_DOWNOVER)
         End If
     End Sub
 
@@ -31,9 +31,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdLeftTop_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLeftTop.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftTop, 4)
+            HandleBtnBitmap(cmdLeftTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftTop, 1)
+            HandleBtnBitmap(cmdLeftTop, BTN_OVER)
         End If
     End Sub
 
@@ -43,9 +43,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdLeftTop_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLeftTop.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftTop, 4)
+            HandleBtnBitmap(cmdLeftTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftTop, 0)
+            HandleBtnBitmap(cmdLeftTop, BTN_UP)
         End If
     End Sub
 
@@ -55,9 +55,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdLeftTop_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLeftTop.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftTop, 4)
+            HandleBtnBitmap(cmdLeftTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftTop, 1)
+            HandleBtnBitmap(cmdLeftTop, BTN_OVER)
         End If
     End Sub
 
@@ -67,97 +67,97 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdTop_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdTop.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdTop, 4)
+            HandleBtnBitmap(cmdTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdTop, 3)
+            HandleBtnBitmap(cmdTop, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdTop_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTop.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdTop, 4)
+            HandleBtnBitmap(cmdTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdTop, 1)
+            HandleBtnBitmap(cmdTop, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdTop_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTop.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdTop, 4)
+            HandleBtnBitmap(cmdTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdTop, 0)
+            HandleBtnBitmap(cmdTop, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdTop_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdTop.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdTop, 4)
+            HandleBtnBitmap(cmdTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdTop, 1)
+            HandleBtnBitmap(cmdTop, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdRightTop_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdRightTop.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightTop, 4)
+            HandleBtnBitmap(cmdRightTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightTop, 3)
+            HandleBtnBitmap(cmdRightTop, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdRightTop_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRightTop.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightTop, 4)
+            HandleBtnBitmap(cmdRightTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightTop, 1)
+            HandleBtnBitmap(cmdRightTop, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdRightTop_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRightTop.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightTop, 4)
+            HandleBtnBitmap(cmdRightTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightTop, 0)
+            HandleBtnBitmap(cmdRightTop, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdRightTop_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdRightTop.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightTop, 4)
+            HandleBtnBitmap(cmdRightTop, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightTop, 1)
+            HandleBtnBitmap(cmdRightTop, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdLeft_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLeft.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeft, 4)
+            HandleBtnBitmap(cmdLeft, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeft, 3)
+            HandleBtnBitmap(cmdLeft, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdLeft_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLeft.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeft, 4)
+            HandleBtnBitmap(cmdLeft, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeft, 1)
+            HandleBtnBitmap(cmdLeft, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdLeft_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLeft.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeft, 4)
+            HandleBtnBitmap(cmdLeft, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeft, 0)
+            HandleBtnBitmap(cmdLeft, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdLeft_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLeft.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeft, 4)
+            HandleBtnBitmap(cmdLeft, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeft, 1)
+            HandleBtnBitmap(cmdLeft, BTN_OVER)
         End If
     End Sub
 
@@ -167,162 +167,162 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdHome_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdHome.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdHome, 4)
+            HandleBtnBitmap(cmdHome, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdHome, 3)
+            HandleBtnBitmap(cmdHome, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdHome_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdHome.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdHome, 4)
+            HandleBtnBitmap(cmdHome, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdHome, 1)
+            HandleBtnBitmap(cmdHome, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdHome_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdHome.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdHome, 4)
+            HandleBtnBitmap(cmdHome, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdHome, 0)
+            HandleBtnBitmap(cmdHome, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdHome_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdHome.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdHome, 4)
+            HandleBtnBitmap(cmdHome, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdHome, 1)
+            HandleBtnBitmap(cmdHome, BTN_OVER)
         End If
     End Sub
 
 
     Private Sub cmdRight_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdRight.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRight, 4)
+            HandleBtnBitmap(cmdRight, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRight, 3)
+            HandleBtnBitmap(cmdRight, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdRight_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRight.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRight, 4)
+            HandleBtnBitmap(cmdRight, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRight, 1)
+            HandleBtnBitmap(cmdRight, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdRight_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRight.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRight, 4)
+            HandleBtnBitmap(cmdRight, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRight, 0)
+            HandleBtnBitmap(cmdRight, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdRight_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdRight.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRight, 4)
+            HandleBtnBitmap(cmdRight, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRight, 1)
+            HandleBtnBitmap(cmdRight, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdLeftBottom_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLeftBottom.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftBottom, 4)
+            HandleBtnBitmap(cmdLeftBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftBottom, 3)
+            HandleBtnBitmap(cmdLeftBottom, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdLeftBottom_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLeftBottom.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftBottom, 4)
+            HandleBtnBitmap(cmdLeftBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftBottom, 1)
+            HandleBtnBitmap(cmdLeftBottom, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdLeftBottom_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLeftBottom.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftBottom, 4)
+            HandleBtnBitmap(cmdLeftBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftBottom, 0)
+            HandleBtnBitmap(cmdLeftBottom, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdLeftBottom_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLeftBottom.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdLeftBottom, 4)
+            HandleBtnBitmap(cmdLeftBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdLeftBottom, 1)
+            HandleBtnBitmap(cmdLeftBottom, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdBottom_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdBottom.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdBottom, 4)
+            HandleBtnBitmap(cmdBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdBottom, 3)
+            HandleBtnBitmap(cmdBottom, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdBottom_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBottom.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdBottom, 4)
+            HandleBtnBitmap(cmdBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdBottom, 1)
+            HandleBtnBitmap(cmdBottom, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdBottom_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdBottom.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdBottom, 4)
+            HandleBtnBitmap(cmdBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdBottom, 0)
+            HandleBtnBitmap(cmdBottom, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdBottom_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdBottom.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdBottom, 4)
+            HandleBtnBitmap(cmdBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdBottom, 1)
+            HandleBtnBitmap(cmdBottom, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdRightBottom_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdRightBottom.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightBottom, 4)
+            HandleBtnBitmap(cmdRightBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightBottom, 3)
+            HandleBtnBitmap(cmdRightBottom, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdRightBottom_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRightBottom.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightBottom, 4)
+            HandleBtnBitmap(cmdRightBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightBottom, 1)
+            HandleBtnBitmap(cmdRightBottom, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdRightBottom_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdRightBottom.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightBottom, 4)
+            HandleBtnBitmap(cmdRightBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightBottom, 0)
+            HandleBtnBitmap(cmdRightBottom, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdRightBottom_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdRightBottom.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdRightBottom, 4)
+            HandleBtnBitmap(cmdRightBottom, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdRightBottom, 1)
+            HandleBtnBitmap(cmdRightBottom, BTN_OVER)
         End If
     End Sub
 
@@ -330,14 +330,14 @@ Partial Public Class frmMain
         ' Swing has one condition more than the direction buttons. A camera with SupportRS485 gets
         ' the disabled image even when it supports pan/tilt and no mode blocks it.
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdSwing, 4)
+            HandleBtnBitmap(cmdSwing, BTN_GRAY)
         Else
             ' The RS485 flag is only read after the shared disabled test has passed, so for a
             ' camera without pan/tilt support it makes no difference.
             If CamInfo(SysInfo.ActiveCam).SupportRS485 Then
-                HandleBtnBitmap(cmdSwing, 4)
+                HandleBtnBitmap(cmdSwing, BTN_GRAY)
             Else
-                HandleBtnBitmap(cmdSwing, 3)
+                HandleBtnBitmap(cmdSwing, BTN_DOWNOVER)
             End If
         End If
     End Sub
@@ -348,12 +348,12 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdSwing_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSwing.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdSwing, 4)
+            HandleBtnBitmap(cmdSwing, BTN_GRAY)
         Else
             If CamInfo(SysInfo.ActiveCam).SupportRS485 Then
-                HandleBtnBitmap(cmdSwing, 4)
+                HandleBtnBitmap(cmdSwing, BTN_GRAY)
             Else
-                HandleBtnBitmap(cmdSwing, 1)
+                HandleBtnBitmap(cmdSwing, BTN_OVER)
             End If
         End If
     End Sub
@@ -364,27 +364,27 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdSwing_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSwing.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdSwing, 4)
+            HandleBtnBitmap(cmdSwing, BTN_GRAY)
         Else
             If CamInfo(SysInfo.ActiveCam).SupportRS485 Then
-                HandleBtnBitmap(cmdSwing, 4)
+                HandleBtnBitmap(cmdSwing, BTN_GRAY)
             Else
-                HandleBtnBitmap(cmdSwing, 0)
+                HandleBtnBitmap(cmdSwing, BTN_UP)
             End If
         End If
     End Sub
 
     Private Sub cmdSwing_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdSwing.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Or Not CamInfo(SysInfo.ActiveCam).IsAssign Or Not CamInfo(SysInfo.ActiveCam).SupportPT Then
-            HandleBtnBitmap(cmdSwing, 4)
+            HandleBtnBitmap(cmdSwing, BTN_GRAY)
         Else
             If CamInfo(SysInfo.ActiveCam).SupportRS485 Then
-                HandleBtnBitmap(cmdSwing, 4)
+                HandleBtnBitmap(cmdSwing, BTN_GRAY)
             Else
                 If CamInfo(SysInfo.ActiveCam).SupportRS485 Then
-                    HandleBtnBitmap(cmdSwing, 4)
+                    HandleBtnBitmap(cmdSwing, BTN_GRAY)
                 Else
-                    HandleBtnBitmap(cmdSwing, 1)
+                    HandleBtnBitmap(cmdSwing, BTN_OVER)
                 End If
             End If
         End If

@@ -361,38 +361,38 @@ Partial Public Class frmMain
         Select Case bOnOff
             Case True
                 If SysInfo.SettingMode Then
-                    HandleBtnBitmap(cmdSetting, 1)
+                    HandleBtnBitmap(cmdSetting, BTN_OVER)
                 Else
-                    HandleBtnBitmap(cmdSetting, 0)
+                    HandleBtnBitmap(cmdSetting, BTN_UP)
                 End If
 
-                HandleBtnBitmap(cmdPlay, 0)
+                HandleBtnBitmap(cmdPlay, BTN_UP)
 
                 If SysInfo.LockMode Then
-                    HandleBtnBitmap(cmdLock, 1)
+                    HandleBtnBitmap(cmdLock, BTN_OVER)
                 Else
-                    HandleBtnBitmap(cmdLock, 0)
+                    HandleBtnBitmap(cmdLock, BTN_UP)
                 End If
 
-                HandleBtnBitmap(cmdViewMode1, 0)
-                HandleBtnBitmap(cmdViewMode4, 0)
-                HandleBtnBitmap(cmdViewMode9, 0)
-                HandleBtnBitmap(cmdViewMode16, 0)
-                HandleBtnBitmap(cmdViewModeFull, 0)
+                HandleBtnBitmap(cmdViewMode1, BTN_UP)
+                HandleBtnBitmap(cmdViewMode4, BTN_UP)
+                HandleBtnBitmap(cmdViewMode9, BTN_UP)
+                HandleBtnBitmap(cmdViewMode16, BTN_UP)
+                HandleBtnBitmap(cmdViewModeFull, BTN_UP)
 
                 If SysInfo.CamCount > 0 Then
-                    HandleBtnBitmap(cmdScan, 0)
-                    HandleBtnBitmap(cmdPrev, 0)
-                    HandleBtnBitmap(cmdNext, 0)
-                    HandleBtnBitmap(cmdSnapshot, 0)
-                    HandleBtnBitmap(cmdAllSnapshot, 0)
+                    HandleBtnBitmap(cmdScan, BTN_UP)
+                    HandleBtnBitmap(cmdPrev, BTN_UP)
+                    HandleBtnBitmap(cmdNext, BTN_UP)
+                    HandleBtnBitmap(cmdSnapshot, BTN_UP)
+                    HandleBtnBitmap(cmdAllSnapshot, BTN_UP)
                     ' CamInfo is indexed by ActiveCam, which is reached only when at least one
                     ' camera exists.
                     If CamInfo(SysInfo.ActiveCam).IsAssign Then
                         If CamInfo(SysInfo.ActiveCam).IsRecord Then
-                            HandleBtnBitmap(cmdRecord, 2)
+                            HandleBtnBitmap(cmdRecord, BTN_DOWN)
                         Else
-                            HandleBtnBitmap(cmdRecord, 0)
+                            HandleBtnBitmap(cmdRecord, BTN_UP)
                         End If
                     End If
 
@@ -400,15 +400,15 @@ Partial Public Class frmMain
                         ' OEM_MODEL decides which of the two all-record buttons is in use. The
                         ' other one is not touched here.
                         If OEM_MODEL = "NC Monitor JP" Then
-                            HandleBtnBitmap(cmdAllRecordC, 2)
+                            HandleBtnBitmap(cmdAllRecordC, BTN_DOWN)
                         Else
-                            HandleBtnBitmap(cmdAllRecord, 2)
+                            HandleBtnBitmap(cmdAllRecord, BTN_DOWN)
                         End If
                     Else
                         If OEM_MODEL = "NC Monitor JP" Then
-                            HandleBtnBitmap(cmdAllRecordC, 0)
+                            HandleBtnBitmap(cmdAllRecordC, BTN_UP)
                         Else
-                            HandleBtnBitmap(cmdAllRecord, 0)
+                            HandleBtnBitmap(cmdAllRecord, BTN_UP)
                         End If
                     End If
 
@@ -417,83 +417,83 @@ Partial Public Class frmMain
                     ' had.
                     If SysInfo.SettingMode = False And CamInfo(SysInfo.ActiveCam).IsAssign Then
                         If CamInfo(SysInfo.ActiveCam).SupportPT = True Then
-                            HandleBtnBitmap(cmdTop, 0)
-                            HandleBtnBitmap(cmdHome, 0)
-                            HandleBtnBitmap(cmdLeft, 0)
-                            HandleBtnBitmap(cmdRight, 0)
-                            HandleBtnBitmap(cmdBottom, 0)
+                            HandleBtnBitmap(cmdTop, BTN_UP)
+                            HandleBtnBitmap(cmdHome, BTN_UP)
+                            HandleBtnBitmap(cmdLeft, BTN_UP)
+                            HandleBtnBitmap(cmdRight, BTN_UP)
+                            HandleBtnBitmap(cmdBottom, BTN_UP)
                             If CamInfo(SysInfo.ActiveCam).SupportRS485 = True Then
-                                HandleBtnBitmap(cmdSwing, 4)
+                                HandleBtnBitmap(cmdSwing, BTN_GRAY)
                             Else
-                                HandleBtnBitmap(cmdSwing, 0)
+                                HandleBtnBitmap(cmdSwing, BTN_UP)
                             End If
 
                             ' Diagonal moves are set only for models other than "NC Monitor JP".
                             If OEM_MODEL <> "NC Monitor JP" Then
-                                HandleBtnBitmap(cmdLeftTop, 0)
-                                HandleBtnBitmap(cmdRightTop, 0)
-                                HandleBtnBitmap(cmdLeftBottom, 0)
-                                HandleBtnBitmap(cmdRightBottom, 0)
+                                HandleBtnBitmap(cmdLeftTop, BTN_UP)
+                                HandleBtnBitmap(cmdRightTop, BTN_UP)
+                                HandleBtnBitmap(cmdLeftBottom, BTN_UP)
+                                HandleBtnBitmap(cmdRightBottom, BTN_UP)
                             End If
                         End If
 
                         If CamInfo(SysInfo.ActiveCam).SupportTriggerOut Then
                             If CamInfo(SysInfo.ActiveCam).TriggerOut Then
-                                HandleBtnBitmap(cmdTriggerOut, 2)
+                                HandleBtnBitmap(cmdTriggerOut, BTN_DOWN)
                             Else
-                                HandleBtnBitmap(cmdTriggerOut, 0)
+                                HandleBtnBitmap(cmdTriggerOut, BTN_UP)
                             End If
                         Else
-                            HandleBtnBitmap(cmdTriggerOut, 4)
+                            HandleBtnBitmap(cmdTriggerOut, BTN_GRAY)
                         End If
 
                         If CamInfo(SysInfo.ActiveCam).SupportListen Then
                             If CamInfo(SysInfo.ActiveCam).IsListen Then
-                                HandleBtnBitmap(cmdAudio, 2)
+                                HandleBtnBitmap(cmdAudio, BTN_DOWN)
                             Else
-                                HandleBtnBitmap(cmdAudio, 0)
+                                HandleBtnBitmap(cmdAudio, BTN_UP)
                             End If
                         Else
-                            HandleBtnBitmap(cmdAudio, 4)
+                            HandleBtnBitmap(cmdAudio, BTN_GRAY)
                         End If
 
                         If CamInfo(SysInfo.ActiveCam).SupportTalk Then
                             If CamInfo(SysInfo.ActiveCam).IsTalk Then
-                                HandleBtnBitmap(cmdTalk, 2)
+                                HandleBtnBitmap(cmdTalk, BTN_DOWN)
                             Else
-                                HandleBtnBitmap(cmdTalk, 0)
+                                HandleBtnBitmap(cmdTalk, BTN_UP)
                             End If
                         Else
-                            HandleBtnBitmap(cmdTalk, 4)
+                            HandleBtnBitmap(cmdTalk, BTN_GRAY)
                         End If
                     End If
                 Else
                     ' With no cameras, every camera button gets state 4, including the diagonals,
                     ' for any model.
-                    HandleBtnBitmap(cmdScan, 4)
-                    HandleBtnBitmap(cmdPrev, 4)
-                    HandleBtnBitmap(cmdNext, 4)
-                    HandleBtnBitmap(cmdSnapshot, 4)
-                    HandleBtnBitmap(cmdAllSnapshot, 4)
-                    HandleBtnBitmap(cmdAudio, 4)
-                    HandleBtnBitmap(cmdTalk, 4)
-                    HandleBtnBitmap(cmdRecord, 4)
+                    HandleBtnBitmap(cmdScan, BTN_GRAY)
+                    HandleBtnBitmap(cmdPrev, BTN_GRAY)
+                    HandleBtnBitmap(cmdNext, BTN_GRAY)
+                    HandleBtnBitmap(cmdSnapshot, BTN_GRAY)
+                    HandleBtnBitmap(cmdAllSnapshot, BTN_GRAY)
+                    HandleBtnBitmap(cmdAudio, BTN_GRAY)
+                    HandleBtnBitmap(cmdTalk, BTN_GRAY)
+                    HandleBtnBitmap(cmdRecord, BTN_GRAY)
                     If OEM_MODEL = "NC Monitor JP" Then
-                        HandleBtnBitmap(cmdAllRecordC, 4)
+                        HandleBtnBitmap(cmdAllRecordC, BTN_GRAY)
                     Else
-                        HandleBtnBitmap(cmdAllRecord, 4)
+                        HandleBtnBitmap(cmdAllRecord, BTN_GRAY)
                     End If
 
-                    HandleBtnBitmap(cmdTop, 4)
-                    HandleBtnBitmap(cmdHome, 4)
-                    HandleBtnBitmap(cmdLeft, 4)
-                    HandleBtnBitmap(cmdRight, 4)
-                    HandleBtnBitmap(cmdBottom, 4)
-                    HandleBtnBitmap(cmdSwing, 4)
-                    HandleBtnBitmap(cmdLeftTop, 4)
-                    HandleBtnBitmap(cmdRightTop, 4)
-                    HandleBtnBitmap(cmdLeftBottom, 4)
-                    HandleBtnBitmap(cmdRightBottom, 4)
+                    HandleBtnBitmap(cmdTop, BTN_GRAY)
+                    HandleBtnBitmap(cmdHome, BTN_GRAY)
+                    HandleBtnBitmap(cmdLeft, BTN_GRAY)
+                    HandleBtnBitmap(cmdRight, BTN_GRAY)
+                    HandleBtnBitmap(cmdBottom, BTN_GRAY)
+                    HandleBtnBitmap(cmdSwing, BTN_GRAY)
+                    HandleBtnBitmap(cmdLeftTop, BTN_GRAY)
+                    HandleBtnBitmap(cmdRightTop, BTN_GRAY)
+                    HandleBtnBitmap(cmdLeftBottom, BTN_GRAY)
+                    HandleBtnBitmap(cmdRightBottom, BTN_GRAY)
                 End If
 
                 lvAllCameraStatus.Enabled = True
@@ -501,49 +501,49 @@ Partial Public Class frmMain
 
             Case False
                 If SysInfo.SettingMode Then
-                    HandleBtnBitmap(cmdSetting, 3)
+                    HandleBtnBitmap(cmdSetting, BTN_DOWNOVER)
                 Else
-                    HandleBtnBitmap(cmdSetting, 4)
+                    HandleBtnBitmap(cmdSetting, BTN_GRAY)
                 End If
 
                 If SysInfo.LockMode Then
-                    HandleBtnBitmap(cmdLock, 3)
+                    HandleBtnBitmap(cmdLock, BTN_DOWNOVER)
                 Else
-                    HandleBtnBitmap(cmdLock, 4)
+                    HandleBtnBitmap(cmdLock, BTN_GRAY)
                 End If
                 ' Both all-record buttons get state 4 here, whichever model is in use.
-                HandleBtnBitmap(cmdAllRecordC, 4)
-                HandleBtnBitmap(cmdAllRecord, 4)
-                HandleBtnBitmap(cmdPlay, 4)
-                HandleBtnBitmap(cmdViewMode1, 4)
-                HandleBtnBitmap(cmdViewMode4, 4)
-                HandleBtnBitmap(cmdViewMode9, 4)
-                HandleBtnBitmap(cmdViewMode16, 4)
-                HandleBtnBitmap(cmdViewModeFull, 4)
+                HandleBtnBitmap(cmdAllRecordC, BTN_GRAY)
+                HandleBtnBitmap(cmdAllRecord, BTN_GRAY)
+                HandleBtnBitmap(cmdPlay, BTN_GRAY)
+                HandleBtnBitmap(cmdViewMode1, BTN_GRAY)
+                HandleBtnBitmap(cmdViewMode4, BTN_GRAY)
+                HandleBtnBitmap(cmdViewMode9, BTN_GRAY)
+                HandleBtnBitmap(cmdViewMode16, BTN_GRAY)
+                HandleBtnBitmap(cmdViewModeFull, BTN_GRAY)
 
-                HandleBtnBitmap(cmdScan, 4)
-                HandleBtnBitmap(cmdPrev, 4)
-                HandleBtnBitmap(cmdNext, 4)
-                HandleBtnBitmap(cmdSnapshot, 4)
-                HandleBtnBitmap(cmdAllSnapshot, 4)
-                HandleBtnBitmap(cmdRecord, 4)
-                HandleBtnBitmap(cmdScan, 4)
+                HandleBtnBitmap(cmdScan, BTN_GRAY)
+                HandleBtnBitmap(cmdPrev, BTN_GRAY)
+                HandleBtnBitmap(cmdNext, BTN_GRAY)
+                HandleBtnBitmap(cmdSnapshot, BTN_GRAY)
+                HandleBtnBitmap(cmdAllSnapshot, BTN_GRAY)
+                HandleBtnBitmap(cmdRecord, BTN_GRAY)
+                HandleBtnBitmap(cmdScan, BTN_GRAY)
 
-                HandleBtnBitmap(cmdAudio, 4)
-                HandleBtnBitmap(cmdTalk, 4)
+                HandleBtnBitmap(cmdAudio, BTN_GRAY)
+                HandleBtnBitmap(cmdTalk, BTN_GRAY)
 
-                HandleBtnBitmap(cmdTop, 4)
-                HandleBtnBitmap(cmdHome, 4)
-                HandleBtnBitmap(cmdLeft, 4)
-                HandleBtnBitmap(cmdRight, 4)
-                HandleBtnBitmap(cmdBottom, 4)
-                HandleBtnBitmap(cmdSwing, 4)
-                HandleBtnBitmap(cmdLeftTop, 4)
-                HandleBtnBitmap(cmdRightTop, 4)
-                HandleBtnBitmap(cmdLeftBottom, 4)
-                HandleBtnBitmap(cmdRightBottom, 4)
+                HandleBtnBitmap(cmdTop, BTN_GRAY)
+                HandleBtnBitmap(cmdHome, BTN_GRAY)
+                HandleBtnBitmap(cmdLeft, BTN_GRAY)
+                HandleBtnBitmap(cmdRight, BTN_GRAY)
+                HandleBtnBitmap(cmdBottom, BTN_GRAY)
+                HandleBtnBitmap(cmdSwing, BTN_GRAY)
+                HandleBtnBitmap(cmdLeftTop, BTN_GRAY)
+                HandleBtnBitmap(cmdRightTop, BTN_GRAY)
+                HandleBtnBitmap(cmdLeftBottom, BTN_GRAY)
+                HandleBtnBitmap(cmdRightBottom, BTN_GRAY)
 
-                HandleBtnBitmap(cmdTriggerOut, 4)
+                HandleBtnBitmap(cmdTriggerOut, BTN_GRAY)
 
                 lvAllCameraStatus.Enabled = False
 
@@ -563,33 +563,33 @@ Partial Public Class frmMain
     Private Sub EmptyCameraMode(ByVal bOnOff As Boolean)
         Select Case bOnOff
             Case True
-                HandleBtnBitmap(cmdScan, 0)
-                HandleBtnBitmap(cmdPrev, 0)
-                HandleBtnBitmap(cmdNext, 0)
-                HandleBtnBitmap(cmdAudio, 0)
-                HandleBtnBitmap(cmdTalk, 0)
-                HandleBtnBitmap(cmdRecord, 0)
+                HandleBtnBitmap(cmdScan, BTN_UP)
+                HandleBtnBitmap(cmdPrev, BTN_UP)
+                HandleBtnBitmap(cmdNext, BTN_UP)
+                HandleBtnBitmap(cmdAudio, BTN_UP)
+                HandleBtnBitmap(cmdTalk, BTN_UP)
+                HandleBtnBitmap(cmdRecord, BTN_UP)
                 If OEM_MODEL = "NC Monitor JP" Then
-                    HandleBtnBitmap(cmdAllRecordC, 0)
+                    HandleBtnBitmap(cmdAllRecordC, BTN_UP)
                 Else
-                    HandleBtnBitmap(cmdAllRecord, 0)
+                    HandleBtnBitmap(cmdAllRecord, BTN_UP)
                 End If
-                HandleBtnBitmap(cmdSnapshot, 0)
-                HandleBtnBitmap(cmdAllSnapshot, 0)
+                HandleBtnBitmap(cmdSnapshot, BTN_UP)
+                HandleBtnBitmap(cmdAllSnapshot, BTN_UP)
             Case False
-                HandleBtnBitmap(cmdScan, 4)
-                HandleBtnBitmap(cmdPrev, 4)
-                HandleBtnBitmap(cmdNext, 4)
-                HandleBtnBitmap(cmdAudio, 4)
-                HandleBtnBitmap(cmdTalk, 4)
-                HandleBtnBitmap(cmdRecord, 4)
+                HandleBtnBitmap(cmdScan, BTN_GRAY)
+                HandleBtnBitmap(cmdPrev, BTN_GRAY)
+                HandleBtnBitmap(cmdNext, BTN_GRAY)
+                HandleBtnBitmap(cmdAudio, BTN_GRAY)
+                HandleBtnBitmap(cmdTalk, BTN_GRAY)
+                HandleBtnBitmap(cmdRecord, BTN_GRAY)
                 If OEM_MODEL = "NC Monitor JP" Then
-                    HandleBtnBitmap(cmdAllRecordC, 4)
+                    HandleBtnBitmap(cmdAllRecordC, BTN_GRAY)
                 Else
-                    HandleBtnBitmap(cmdAllRecord, 4)
+                    HandleBtnBitmap(cmdAllRecord, BTN_GRAY)
                 End If
-                HandleBtnBitmap(cmdSnapshot, 4)
-                HandleBtnBitmap(cmdAllSnapshot, 4)
+                HandleBtnBitmap(cmdSnapshot, BTN_GRAY)
+                HandleBtnBitmap(cmdAllSnapshot, BTN_GRAY)
         End Select
 
     End Sub

@@ -40,7 +40,7 @@ Partial Public Class frmMain
                                     bStart = CheckOneCameraRecordSpace(m_iCamNo(i))
                                     If bStart = True Then
                                         CamStartRecord(m_iCamNo(i), 1, 0, 0)
-                                        HandleBtnBitmap(cmdRecord, 3)
+                                        HandleBtnBitmap(cmdRecord, BTN_DOWNOVER)
                                     Else
                                         PutStatusText(CamInfo(m_iCamNo(i)).Index, "Record", "DiskFull")
                                     End If
@@ -155,7 +155,7 @@ Partial Public Class frmMain
                     If CamInfo(SysInfo.ActiveCam).IsTalk = True Then
                         CamInfo(SysInfo.ActiveCam).IsTalk = False
                         Cam(SysInfo.ActiveCam).StopAudioTalk()
-                        HandleBtnBitmap(cmdTalk, 1)
+                        HandleBtnBitmap(cmdTalk, BTN_OVER)
                     Else
                         ' The wait cursor covers the blocking AudioTalk call and both 200 ms
                         ' pauses.
@@ -171,7 +171,7 @@ Partial Public Class frmMain
                         Select Case (nRet)
                             Case -1
                                 CamInfo(SysInfo.ActiveCam).IsTalk = True
-                                HandleBtnBitmap(cmdTalk, 3)
+                                HandleBtnBitmap(cmdTalk, BTN_DOWNOVER)
                             Case 0
                             Case 1
                                 MsgBox(m_sMessage(18) & Chr(13) & Chr(10) & m_sMessage(19), MsgBoxStyle.Critical)
@@ -195,7 +195,7 @@ Partial Public Class frmMain
             ' Bitmap 4 marks the button unavailable while in setting mode, in lock mode, or with
             ' no cameras.
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdTalk, 4)
+                HandleBtnBitmap(cmdTalk, BTN_GRAY)
             End If
         End If
     End Sub
@@ -203,14 +203,14 @@ Partial Public Class frmMain
     Private Sub cmdTalk_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTalk.MouseHover
         If CamInfo(SysInfo.ActiveCam).SupportTalk And CamInfo(SysInfo.ActiveCam).Audio Then
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdTalk, 4)
+                HandleBtnBitmap(cmdTalk, BTN_GRAY)
             Else
                 ' Bitmaps 1 and 3 are the hover images, and 3 is used while talking. When the
                 ' mouse leaves, 0 and 2 are shown instead.
                 If CamInfo(SysInfo.ActiveCam).IsAssign And CamInfo(SysInfo.ActiveCam).IsTalk Then
-                    HandleBtnBitmap(cmdTalk, 3)
+                    HandleBtnBitmap(cmdTalk, BTN_DOWNOVER)
                 Else
-                    HandleBtnBitmap(cmdTalk, 1)
+                    HandleBtnBitmap(cmdTalk, BTN_OVER)
                 End If
             End If
         End If
@@ -219,12 +219,12 @@ Partial Public Class frmMain
     Private Sub cmdTalk_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTalk.MouseLeave
         If CamInfo(SysInfo.ActiveCam).SupportTalk And CamInfo(SysInfo.ActiveCam).Audio Then
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdTalk, 4)
+                HandleBtnBitmap(cmdTalk, BTN_GRAY)
             Else
                 If CamInfo(SysInfo.ActiveCam).IsAssign And CamInfo(SysInfo.ActiveCam).IsTalk Then
-                    HandleBtnBitmap(cmdTalk, 2)
+                    HandleBtnBitmap(cmdTalk, BTN_DOWN)
                 Else
-                    HandleBtnBitmap(cmdTalk, 0)
+                    HandleBtnBitmap(cmdTalk, BTN_UP)
                 End If
             End If
         End If
@@ -233,7 +233,7 @@ Partial Public Class frmMain
     Private Sub cmdTalk_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdTalk.MouseUp
         If CamInfo(SysInfo.ActiveCam).SupportTalk And CamInfo(SysInfo.ActiveCam).Audio Then
             If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-                HandleBtnBitmap(cmdTalk, 4)
+                HandleBtnBitmap(cmdTalk, BTN_GRAY)
             End If
         End If
     End Sub

@@ -66,27 +66,27 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdAllSnapshot_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdAllSnapshot.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdAllSnapshot, 4)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdAllSnapshot, 3)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdAllSnapshot_MouseHover(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAllSnapshot.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
 
-            HandleBtnBitmap(cmdAllSnapshot, 4)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdAllSnapshot, 1)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdAllSnapshot_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAllSnapshot.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
 
-            HandleBtnBitmap(cmdAllSnapshot, 4)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdAllSnapshot, 0)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_UP)
         End If
     End Sub
 
@@ -95,9 +95,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdAllSnapshot_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdAllSnapshot.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdAllSnapshot, 4)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdAllSnapshot, 1)
+            HandleBtnBitmap(cmdAllSnapshot, BTN_OVER)
         End If
     End Sub
     ''' <summary>
@@ -138,33 +138,33 @@ Partial Public Class frmMain
 
     Private Sub cmdZOOM_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdZOOM.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdZOOM, 4)
+            HandleBtnBitmap(cmdZOOM, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdZOOM, 3)
+            HandleBtnBitmap(cmdZOOM, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdZOOM_MouseHover(ByVal sender As Object, ByVal e As EventArgs) Handles cmdZOOM.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdZOOM, 4)
+            HandleBtnBitmap(cmdZOOM, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdZOOM, 1)
+            HandleBtnBitmap(cmdZOOM, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdZOOM_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles cmdZOOM.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdZOOM, 4)
+            HandleBtnBitmap(cmdZOOM, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdZOOM, 0)
+            HandleBtnBitmap(cmdZOOM, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdZOOM_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles cmdZOOM.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            HandleBtnBitmap(cmdZOOM, 4)
+            HandleBtnBitmap(cmdZOOM, BTN_GRAY)
         Else
-            HandleBtnBitmap(cmdZOOM, 1)
+            HandleBtnBitmap(cmdZOOM, BTN_OVER)
         End If
     End Sub
 

@@ -81,42 +81,42 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdSetting_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdSetting.MouseDown
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdSetting, 3)
+            Call HandleBtnBitmap(cmdSetting, BTN_DOWNOVER)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdSetting, 4)
+            Call HandleBtnBitmap(cmdSetting, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSetting, 1)
+            Call HandleBtnBitmap(cmdSetting, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdSetting_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSetting.MouseHover
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdSetting, 3)
+            Call HandleBtnBitmap(cmdSetting, BTN_DOWNOVER)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdSetting, 4)
+            Call HandleBtnBitmap(cmdSetting, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSetting, 1)
+            Call HandleBtnBitmap(cmdSetting, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdSetting_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSetting.MouseLeave
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdSetting, 2)
+            Call HandleBtnBitmap(cmdSetting, BTN_DOWN)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdSetting, 4)
+            Call HandleBtnBitmap(cmdSetting, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSetting, 0)
+            Call HandleBtnBitmap(cmdSetting, BTN_UP)
         End If
 
     End Sub
 
     Private Sub cmdSetting_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdSetting.MouseUp
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdSetting, 3)
+            Call HandleBtnBitmap(cmdSetting, BTN_DOWNOVER)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdSetting, 4)
+            Call HandleBtnBitmap(cmdSetting, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSetting, 0)
+            Call HandleBtnBitmap(cmdSetting, BTN_UP)
         End If
 
     End Sub
@@ -147,33 +147,33 @@ Partial Public Class frmMain
     End Sub
     Private Sub cmdPlay_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdPlay.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdPlay, 4)
+            Call HandleBtnBitmap(cmdPlay, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdPlay, 3)
+            Call HandleBtnBitmap(cmdPlay, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdPlay_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPlay.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdPlay, 4)
+            Call HandleBtnBitmap(cmdPlay, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdPlay, 1)
+            Call HandleBtnBitmap(cmdPlay, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdPlay_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPlay.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdPlay, 4)
+            Call HandleBtnBitmap(cmdPlay, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdPlay, 0)
+            Call HandleBtnBitmap(cmdPlay, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdPlay_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdPlay.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdPlay, 4)
+            Call HandleBtnBitmap(cmdPlay, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdPlay, 0)
+            Call HandleBtnBitmap(cmdPlay, BTN_UP)
         End If
     End Sub
 
@@ -200,10 +200,10 @@ Partial Public Class frmMain
 
         If SysInfo.IsAllRecord Then
             SysInfo.IsAllRecord = False
-            Call HandleBtnBitmap(Pic, 1)
+            Call HandleBtnBitmap(Pic, BTN_OVER)
         Else
             SysInfo.IsAllRecord = True
-            Call HandleBtnBitmap(Pic, 3)
+            Call HandleBtnBitmap(Pic, BTN_DOWNOVER)
         End If
 
         ' Rows are walked in display order. m_iCamNo(i) gives the camera number for record calls,
@@ -220,7 +220,7 @@ Partial Public Class frmMain
                     ' The single-camera record button follows the active camera only, so it is
                     ' updated when that camera's state changes.
                     If m_iCamNo(i) = SysInfo.ActiveCam Then
-                        Call HandleBtnBitmap(cmdRecord, 2)
+                        Call HandleBtnBitmap(cmdRecord, BTN_DOWN)
                     End If
                 Else
                     Call PutStatusText(i, "Record", "DiskFull")
@@ -230,7 +230,7 @@ Partial Public Class frmMain
                 Call CamStopRecord(CInt(m_iCamNo(i)), 0, 0, 0)
 
                 If m_iCamNo(i) = SysInfo.ActiveCam Then
-                    Call HandleBtnBitmap(cmdRecord, 0)
+                    Call HandleBtnBitmap(cmdRecord, BTN_UP)
                 End If
             End If
         Next
@@ -250,9 +250,9 @@ Partial Public Class frmMain
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
             If SysInfo.IsAllRecord Then
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             Else
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             End If
         End If
 
@@ -268,15 +268,15 @@ Partial Public Class frmMain
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
             If SysInfo.IsAllRecord Then
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             Else
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             End If
         Else
             If SysInfo.IsAllRecord Then
-                Call HandleBtnBitmap(Pic, 3)
+                Call HandleBtnBitmap(Pic, BTN_DOWNOVER)
             Else
-                Call HandleBtnBitmap(Pic, 1)
+                Call HandleBtnBitmap(Pic, BTN_OVER)
             End If
         End If
     End Sub
@@ -291,15 +291,15 @@ Partial Public Class frmMain
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
             If SysInfo.IsAllRecord Then
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             Else
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             End If
         Else
             If SysInfo.IsAllRecord Then
-                Call HandleBtnBitmap(Pic, 2)
+                Call HandleBtnBitmap(Pic, BTN_DOWN)
             Else
-                Call HandleBtnBitmap(Pic, 0)
+                Call HandleBtnBitmap(Pic, BTN_UP)
             End If
         End If
     End Sub
@@ -314,9 +314,9 @@ Partial Public Class frmMain
 
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
             If SysInfo.IsAllRecord Then
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             Else
-                Call HandleBtnBitmap(Pic, 4)
+                Call HandleBtnBitmap(Pic, BTN_GRAY)
             End If
         End If
     End Sub
@@ -348,7 +348,7 @@ Partial Public Class frmMain
                     Call RefreshViewSelectBtnStatus()
                 End If
                 ' Runs whether or not the login succeeded.
-                Call HandleBtnBitmap(cmdLock, 0)
+                Call HandleBtnBitmap(cmdLock, BTN_UP)
             Else
                 ' With no admin ID set, unlocking needs no login.
                 SysInfo.LockMode = False
@@ -366,47 +366,47 @@ Partial Public Class frmMain
 
     Private Sub cmdLock_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLock.MouseDown
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdLock, 4)
+            Call HandleBtnBitmap(cmdLock, BTN_GRAY)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdLock, 3)
+            Call HandleBtnBitmap(cmdLock, BTN_DOWNOVER)
         Else
-            Call HandleBtnBitmap(cmdLock, 1)
+            Call HandleBtnBitmap(cmdLock, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdLock_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLock.MouseHover
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdLock, 4)
+            Call HandleBtnBitmap(cmdLock, BTN_GRAY)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdLock, 3)
+            Call HandleBtnBitmap(cmdLock, BTN_DOWNOVER)
         Else
-            Call HandleBtnBitmap(cmdLock, 1)
+            Call HandleBtnBitmap(cmdLock, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdLock_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdLock.MouseLeave
 
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdLock, 4)
+            Call HandleBtnBitmap(cmdLock, BTN_GRAY)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdLock, 2)
+            Call HandleBtnBitmap(cmdLock, BTN_DOWN)
         Else
-            Call HandleBtnBitmap(cmdLock, 0)
+            Call HandleBtnBitmap(cmdLock, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdLock_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdLock.MouseUp
         If SysInfo.SettingMode Then
-            Call HandleBtnBitmap(cmdLock, 4)
+            Call HandleBtnBitmap(cmdLock, BTN_GRAY)
         ElseIf SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdLock, 3)
+            Call HandleBtnBitmap(cmdLock, BTN_DOWNOVER)
         Else
             ' Only reached when unlocked, so a failed login leaves the flag set until a later
             ' unlocked MouseUp.
             If m_bBypassButton Then
                 m_bBypassButton = False
             Else
-                Call HandleBtnBitmap(cmdLock, 1)
+                Call HandleBtnBitmap(cmdLock, BTN_OVER)
             End If
         End If
     End Sub
@@ -438,33 +438,33 @@ Partial Public Class frmMain
 
     Private Sub cmdViewMode4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewMode4.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode4, 4)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode4, 3)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdViewMode4_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode4.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode4, 4)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode4, 1)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdViewMode4_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode4.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode4, 4)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode4, 0)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdViewMode4_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewMode4.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode4, 4)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode4, 0)
+            Call HandleBtnBitmap(cmdViewMode4, BTN_UP)
         End If
     End Sub
 
@@ -486,33 +486,33 @@ Partial Public Class frmMain
     End Sub
     Private Sub cmdViewMode9_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewMode9.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode9, 4)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode9, 3)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_DOWNOVER)
         End If
     End Sub
 
     Private Sub cmdViewMode9_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode9.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode9, 4)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode9, 1)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdViewMode9_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode9.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode9, 4)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode9, 0)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdViewMode9_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewMode9.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode9, 4)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode9, 0)
+            Call HandleBtnBitmap(cmdViewMode9, BTN_UP)
         End If
     End Sub
 
@@ -535,34 +535,34 @@ Partial Public Class frmMain
     End Sub
     Private Sub cmdViewMode16_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewMode16.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode16, 4)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode16, 3)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_DOWNOVER)
         End If
 
     End Sub
 
     Private Sub cmdViewMode16_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode16.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode16, 4)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode16, 1)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdViewMode16_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewMode16.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode16, 4)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode16, 0)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_UP)
         End If
     End Sub
 
     Private Sub cmdViewMode16_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewMode16.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewMode16, 4)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewMode16, 0)
+            Call HandleBtnBitmap(cmdViewMode16, BTN_UP)
         End If
     End Sub
 
@@ -581,32 +581,32 @@ Partial Public Class frmMain
     End Sub
     Private Sub cmdViewModeFull_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewModeFull.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewModeFull, 4)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewModeFull, 3)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_DOWNOVER)
         End If
     End Sub
     Private Sub cmdViewModeFull_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewModeFull.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewModeFull, 4)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewModeFull, 1)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_OVER)
         End If
 
     End Sub
     Private Sub cmdViewModeFull_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdViewModeFull.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewModeFull, 4)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewModeFull, 0)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_UP)
         End If
 
     End Sub
     Private Sub cmdViewModeFull_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdViewModeFull.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdViewModeFull, 4)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdViewModeFull, 0)
+            Call HandleBtnBitmap(cmdViewModeFull, BTN_UP)
         End If
     End Sub
     ''' <summary>
@@ -639,7 +639,7 @@ Partial Public Class frmMain
                 PutActiveBorder(SysInfo.ActiveCam)
                 ' ScanIndex is 0 here, so the first row of the status list is selected.
                 lvAllCameraStatus.Items(SysInfo.ScanIndex).Selected = True
-                Call HandleBtnBitmap(cmdScan, 3)
+                Call HandleBtnBitmap(cmdScan, BTN_DOWNOVER)
             Else
                 VB.MsgBox(m_sMessage(13), vbExclamation, My.Application.Info.Title)
             End If
@@ -658,65 +658,65 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdScan_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdScan.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdScan, 4)
+            Call HandleBtnBitmap(cmdScan, BTN_GRAY)
         Else
             If SysInfo.CamCount > 1 Then
                 If SysInfo.ViewMode = 4 Then
-                    Call HandleBtnBitmap(cmdScan, 3)
+                    Call HandleBtnBitmap(cmdScan, BTN_DOWNOVER)
                 Else
-                    Call HandleBtnBitmap(cmdScan, 1)
+                    Call HandleBtnBitmap(cmdScan, BTN_OVER)
                 End If
 
             Else
-                Call HandleBtnBitmap(cmdScan, 4)
+                Call HandleBtnBitmap(cmdScan, BTN_GRAY)
             End If
         End If
     End Sub
     Private Sub cmdScan_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdScan.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdScan, 4)
+            Call HandleBtnBitmap(cmdScan, BTN_GRAY)
         Else
             If SysInfo.CamCount > 1 Then
                 If SysInfo.ViewMode = 4 Then
-                    Call HandleBtnBitmap(cmdScan, 3)
+                    Call HandleBtnBitmap(cmdScan, BTN_DOWNOVER)
                 Else
-                    Call HandleBtnBitmap(cmdScan, 1)
+                    Call HandleBtnBitmap(cmdScan, BTN_OVER)
                 End If
 
             Else
-                Call HandleBtnBitmap(cmdScan, 4)
+                Call HandleBtnBitmap(cmdScan, BTN_GRAY)
             End If
         End If
     End Sub
     Private Sub cmdScan_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdScan.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdScan, 4)
+            Call HandleBtnBitmap(cmdScan, BTN_GRAY)
         Else
             If SysInfo.CamCount > 1 Then
                 If SysInfo.ViewMode = 4 Then
-                    Call HandleBtnBitmap(cmdScan, 2)
+                    Call HandleBtnBitmap(cmdScan, BTN_DOWN)
                 Else
-                    Call HandleBtnBitmap(cmdScan, 0)
+                    Call HandleBtnBitmap(cmdScan, BTN_UP)
                 End If
 
             Else
-                Call HandleBtnBitmap(cmdScan, 4)
+                Call HandleBtnBitmap(cmdScan, BTN_GRAY)
             End If
         End If
     End Sub
     Private Sub cmdScan_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdScan.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Then
-            Call HandleBtnBitmap(cmdScan, 4)
+            Call HandleBtnBitmap(cmdScan, BTN_GRAY)
         Else
             If SysInfo.CamCount > 1 Then
                 If SysInfo.ViewMode = 4 Then
-                    Call HandleBtnBitmap(cmdScan, 3)
+                    Call HandleBtnBitmap(cmdScan, BTN_DOWNOVER)
                 Else
-                    Call HandleBtnBitmap(cmdScan, 1)
+                    Call HandleBtnBitmap(cmdScan, BTN_OVER)
                 End If
 
             Else
-                Call HandleBtnBitmap(cmdScan, 4)
+                Call HandleBtnBitmap(cmdScan, BTN_GRAY)
             End If
         End If
     End Sub
@@ -763,26 +763,26 @@ Partial Public Class frmMain
     End Sub
     Private Sub cmdSnapshot_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdSnapshot.MouseDown
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            Call HandleBtnBitmap(cmdSnapshot, 4)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSnapshot, 3)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_DOWNOVER)
 
         End If
     End Sub
 
     Private Sub cmdSnapshot_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSnapshot.MouseHover
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            Call HandleBtnBitmap(cmdSnapshot, 4)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSnapshot, 1)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_OVER)
         End If
     End Sub
 
     Private Sub cmdSnapshot_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdSnapshot.MouseLeave
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            Call HandleBtnBitmap(cmdSnapshot, 4)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSnapshot, 0)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_UP)
         End If
     End Sub
 
@@ -792,9 +792,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdSnapshot_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdSnapshot.MouseUp
         If SysInfo.SettingMode Or SysInfo.LockMode Or SysInfo.CamCount < 1 Then
-            Call HandleBtnBitmap(cmdSnapshot, 4)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_GRAY)
         Else
-            Call HandleBtnBitmap(cmdSnapshot, 1)
+            Call HandleBtnBitmap(cmdSnapshot, BTN_OVER)
         End If
     End Sub
 End Class

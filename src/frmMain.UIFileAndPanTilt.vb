@@ -218,7 +218,7 @@ Partial Public Class frmMain
                 Else
                     picUnable.BackColor = ColorTranslator.FromOle(&HCECECE)
                 End If
-                HandleBtnBitmap(picUnable, 0)
+                HandleBtnBitmap(picUnable, BTN_UP)
             Next
         Else
             ' Without ui.ulv no panel or button is positioned; only the model and a few button

@@ -34,8 +34,6 @@ Module modConst
     Public Const BTN_DOWN As Integer = 2
     Public Const BTN_DOWNOVER As Integer = 3
     Public Const BTN_GRAY As Integer = 4
-    Public Const BTN_NORMAL As Integer = BTN_UP
-    Public Const BTN_HOVER As Integer = BTN_OVER
 
     '-- View modes: 1, 4, 9 and 16 cameras; ViewMode 4 is the scan
     Public Const VIEWMODE0 As Integer = 0
