@@ -245,7 +245,7 @@ Partial Public Class frmMain
                 If sStatus = "Off" Then lvAllCameraStatus.Items(iNo).SubItems((5 + 1) - iOffset).Text = ""
 
             Case "TrigIn"
-                If OEM_MODEL <> "NC Monitor JP" Then
+                If OEM_MODEL <> MELLAZO_JP_OEM_MODEL Then
                     ' The list row number is mapped to a camera through m_iCamNo before the
                     ' trigger-in support is read.
                     If CamInfo(m_iCamNo(iNo)).SupportTriggerIn = True Then

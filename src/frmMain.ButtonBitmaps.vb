@@ -82,32 +82,32 @@ Partial Public Class frmMain
                     nIndex = NUMBER_OF_cmdTriggerOut
                     ' For NC Monitor JP this button and the five below it return False before any
                     ' file is looked up, so a skin file for them is never loaded for that model.
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     End If
                 Case NAME_OF_cmdLeftTop
                     nIndex = NUMBER_OF_cmdLeftTop
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     End If
                 Case NAME_OF_cmdLeftBottom
                     nIndex = NUMBER_OF_cmdLeftBottom
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     End If
                 Case NAME_OF_cmdRightTop
                     nIndex = NUMBER_OF_cmdRightTop
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     End If
                 Case NAME_OF_cmdRightBottom
                     nIndex = NUMBER_OF_cmdRightBottom
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     End If
                 Case NAME_OF_cmdZOOM
                     nIndex = NUMBER_OF_cmdZOOM
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     End If
                 ' Any name not listed returns False before a path is built. A new toolbar button
@@ -383,7 +383,7 @@ Partial Public Class frmMain
                 ' image is drawn only for NC Monitor JP, and every other model gets False. The
                 ' skin branch loads image 114 for all models.
                 Case NAME_OF_cmdAllSnapshot
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Select Case nStyle
                             Case BTN_UP
                                 obj.Image = My.Resources._114_up
@@ -420,7 +420,7 @@ Partial Public Class frmMain
                     ' For NC Monitor JP both all-record buttons always show image 116. Other
                     ' models show 129 while SysInfo.IsAllRecord is set. The picture follows that
                     ' flag only when this method runs again after the flag changes.
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Select Case nStyle
                             Case BTN_UP
                                 obj.Image = My.Resources._116_up
@@ -471,7 +471,7 @@ Partial Public Class frmMain
                 ' This uses the same images and rules as cmdAllRecord. Keep the two cases in step
                 ' with each other and with the shared index 16 in the skin branch.
                 Case NAME_OF_cmdAllRecordC
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Select Case nStyle
                             Case BTN_UP
                                 obj.Image = My.Resources._116_up
@@ -613,7 +613,7 @@ Partial Public Class frmMain
                     ' These are the same six buttons the skin branch excludes for NC Monitor JP.
                     ' Both lists must name the same buttons, or the model will show different
                     ' toolbars depending on ReadUIFile.
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     Else
                         Select Case nStyle
@@ -632,7 +632,7 @@ Partial Public Class frmMain
                         End Select
                     End If
                 Case NAME_OF_cmdLeftTop
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     Else
                         Select Case nStyle
@@ -651,7 +651,7 @@ Partial Public Class frmMain
                         End Select
                     End If
                 Case NAME_OF_cmdLeftBottom
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     Else
                         Select Case nStyle
@@ -670,7 +670,7 @@ Partial Public Class frmMain
                         End Select
                     End If
                 Case NAME_OF_cmdRightTop
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     Else
                         Select Case nStyle
@@ -689,7 +689,7 @@ Partial Public Class frmMain
                         End Select
                     End If
                 Case NAME_OF_cmdRightBottom
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     Else
                         Select Case nStyle
@@ -708,7 +708,7 @@ Partial Public Class frmMain
                         End Select
                     End If
                 Case NAME_OF_cmdZOOM
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         Return False
                     Else
                         Select Case nStyle

@@ -137,7 +137,7 @@ Partial Public Class frmMain
 
         ' The number of sub-items depends on OEM_MODEL. "Hawking" drops the
         ' location column and "NC Monitor JP" drops the last status column.
-        If OEM_MODEL <> "Hawking" Then
+        If OEM_MODEL <> HAWKING_OEM_MODEL Then
             lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(CamInfo(m_iCamNo(I)).Location)
         End If
 
@@ -145,7 +145,7 @@ Partial Public Class frmMain
         lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add("")
         lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add("")
         lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add("")
-        If OEM_MODEL <> "NC Monitor JP" Then
+        If OEM_MODEL <> MELLAZO_JP_OEM_MODEL Then
             lvAllCameraStatus.Items(lvAllCameraStatus.Items.Count - 1).SubItems.Add(m_sStatusString(8))
         End If
 

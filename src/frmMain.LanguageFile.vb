@@ -58,7 +58,7 @@ Partial Public Class frmMain
             If sValue <> "" Then
                 OEM_MODEL = Trim(sValue)
             Else
-                OEM_MODEL = "General"
+                OEM_MODEL = GENERAL_OEM_MODEL
                 ' MsgBox is modal, so startup waits here until the box is closed.
                 MsgBox("Not Find OEM_MODEL", vbOKOnly, "Language file")
             End If
@@ -78,7 +78,7 @@ Partial Public Class frmMain
             If sValue <> "" Then
                 Me.Text = Trim(sValue)
             Else
-                Me.Text = "UltraView"
+                Me.Text = TITLE_TEXT_ULTRAVIEW
             End If
 
             ' Column positions in lvAllCameraStatus depend on the model. Hawking has no Location
@@ -87,9 +87,9 @@ Partial Public Class frmMain
             ' the same layout. The IP Address width is 110 for NC Monitor JP, 150 for Hawking and
             ' 100 otherwise.
             Dim iListWidth As Integer
-            If OEM_MODEL = "NC Monitor JP" Then
+            If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                 iListWidth = 110
-            ElseIf OEM_MODEL = "Hawking" Then
+            ElseIf OEM_MODEL = HAWKING_OEM_MODEL Then
                 iListWidth = 150
             Else
                 iListWidth = 100
@@ -101,9 +101,9 @@ Partial Public Class frmMain
                 Me.lvAllCameraStatus.Columns.Add("IP Address", iListWidth)
             End If
 
-            If OEM_MODEL = "NC Monitor JP" Then
+            If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                 iListWidth = 120
-            ElseIf OEM_MODEL = "Hawking" Then
+            ElseIf OEM_MODEL = HAWKING_OEM_MODEL Then
                 iListWidth = 150
             Else
                 iListWidth = 110
@@ -115,15 +115,15 @@ Partial Public Class frmMain
                 Me.lvAllCameraStatus.Columns.Add("Name", iListWidth)
             End If
 
-            If OEM_MODEL = "NC Monitor JP" Then
+            If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                 iListWidth = 120
-            ElseIf OEM_MODEL = "Hawking" Then
+            ElseIf OEM_MODEL = HAWKING_OEM_MODEL Then
                 iListWidth = 110
             Else
                 iListWidth = 110
             End If
             ' Hawking skips the Location column entirely, not just its width.
-            If OEM_MODEL <> "Hawking" Then
+            If OEM_MODEL <> HAWKING_OEM_MODEL Then
                 sValue = PetchString(sFileContent, "frmMain", "colLocation", 1)
                 If sValue <> "" Then
                     Me.lvAllCameraStatus.Columns.Add(sValue, iListWidth)
@@ -132,9 +132,9 @@ Partial Public Class frmMain
                 End If
             End If
 
-            If OEM_MODEL = "NC Monitor JP" Then
+            If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                 iListWidth = 90
-            ElseIf OEM_MODEL = "Hawking" Then
+            ElseIf OEM_MODEL = HAWKING_OEM_MODEL Then
                 iListWidth = 80
             Else
                 iListWidth = 80
@@ -146,9 +146,9 @@ Partial Public Class frmMain
                 Me.lvAllCameraStatus.Columns.Add("Link", iListWidth)
             End If
 
-            If OEM_MODEL = "NC Monitor JP" Then
+            If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                 iListWidth = 80
-            ElseIf OEM_MODEL = "Hawking" Then
+            ElseIf OEM_MODEL = HAWKING_OEM_MODEL Then
                 iListWidth = 80
             Else
                 iListWidth = 70
@@ -167,9 +167,9 @@ Partial Public Class frmMain
             Else
                 Me.lvAllCameraStatus.Columns.Add("Recycle", 60)
             End If
-            If OEM_MODEL = "NC Monitor JP" Then
+            If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                 iListWidth = 70
-            ElseIf OEM_MODEL = "Hawking" Then
+            ElseIf OEM_MODEL = HAWKING_OEM_MODEL Then
                 iListWidth = 70
             Else
                 iListWidth = 60
@@ -183,7 +183,7 @@ Partial Public Class frmMain
 
             ' The key is read for every model but only used when the Trig. In column exists.
             sValue = PetchString(sFileContent, "frmMain", "colTrigIn", 1)
-            If OEM_MODEL <> "NC Monitor JP" Then
+            If OEM_MODEL <> MELLAZO_JP_OEM_MODEL Then
                 If sValue <> "" Then
                     Me.lvAllCameraStatus.Columns.Add(sValue, 60)
                 Else
@@ -458,13 +458,13 @@ Partial Public Class frmMain
             ' In this branch Hawking gets 180-wide columns and no Location column. The branch
             ' without a file uses 150 for Hawking.
             If sValue <> "" Then
-                If OEM_MODEL <> "Hawking" Then
+                If OEM_MODEL <> HAWKING_OEM_MODEL Then
                     Me.lvCameraConfig.Columns.Add(sValue, 115)
                 Else
                     Me.lvCameraConfig.Columns.Add(sValue, 180)
                 End If
             Else
-                If OEM_MODEL <> "Hawking" Then
+                If OEM_MODEL <> HAWKING_OEM_MODEL Then
                     Me.lvCameraConfig.Columns.Add("IP Address", 115)
                 Else
                     Me.lvCameraConfig.Columns.Add("IP Address", 180)
@@ -473,20 +473,20 @@ Partial Public Class frmMain
 
             sValue = PetchString(sFileContent, "PageOfCameraConfiguration", "colCamerName", 1)
             If sValue <> "" Then
-                If OEM_MODEL <> "Hawking" Then
+                If OEM_MODEL <> HAWKING_OEM_MODEL Then
                     Me.lvCameraConfig.Columns.Add(sValue, 135)
                 Else
                     Me.lvCameraConfig.Columns.Add(sValue, 180)
                 End If
             Else
-                If OEM_MODEL <> "Hawking" Then
+                If OEM_MODEL <> HAWKING_OEM_MODEL Then
                     Me.lvCameraConfig.Columns.Add("Camera name", 135)
                 Else
                     Me.lvCameraConfig.Columns.Add("Camera name", 180)
                 End If
             End If
 
-            If OEM_MODEL <> "Hawking" Then
+            If OEM_MODEL <> HAWKING_OEM_MODEL Then
                 sValue = PetchString(sFileContent, "PageOfCameraConfiguration", "colLocation", 1)
                 If sValue <> "" Then
                     Me.lvCameraConfig.Columns.Add(sValue, 115)
@@ -1013,7 +1013,7 @@ Partial Public Class frmMain
         Else
             ' Without language.ulv the window gets a fixed English layout and the method returns
             ' 1. m_sMessage, the labels and the buttons are not assigned in this branch.
-            Me.Text = "UltraView"
+            Me.Text = TITLE_TEXT_ULTRAVIEW
             ' These widths equal the default-model widths of the file branch. All eight columns
             ' are added whatever OEM_MODEL holds.
             Me.lvAllCameraStatus.Columns.Add("IP Address", 100)
@@ -1061,7 +1061,7 @@ Partial Public Class frmMain
             Me.lvCamList.Columns.Add("MAC Address", 115)
 
             'page of camera configuration
-            If OEM_MODEL <> "Hawking" Then
+            If OEM_MODEL <> HAWKING_OEM_MODEL Then
                 Me.lvCameraConfig.Columns.Add("IP Address", 115)
                 Me.lvCameraConfig.Columns.Add("Camera name", 135)
                 Me.lvCameraConfig.Columns.Add("Location", 115)

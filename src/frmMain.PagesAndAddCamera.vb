@@ -23,7 +23,7 @@ Partial Public Class frmMain
         palCameraConfig.Visible = False
         ' The version text depends on OEM_MODEL, and only the default branch shows the assembly
         ' version.
-        If OEM_MODEL = "NC Monitor JP" Then
+        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
             lblVersion.Text = Me.Text & " v 2.00"
         ElseIf OEM_MODEL = "Bravedex" Then
             lblVersion.Text = "HomeRemote Pro Recording and Viewing Software v. 1.0[HRPC2]"
@@ -155,7 +155,7 @@ Partial Public Class frmMain
         palAudio.Visible = False
         palCameraConfig.Visible = False
 
-        If OEM_MODEL = "NC Monitor JP" Then
+        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
             chkTriggerOut.Visible = False
             cboTriggerOutSec.Visible = False
             Label1.Visible = False
@@ -652,7 +652,7 @@ Partial Public Class frmMain
                 ' NC Monitor JP has no trigger-in column. Elsewhere the column shows one of three
                 ' status strings, depending on whether trigger-in is supported and its current
                 ' state.
-                If OEM_MODEL <> "NC Monitor JP" Then
+                If OEM_MODEL <> MELLAZO_JP_OEM_MODEL Then
                     If CamInfo(i).SupportTriggerIn Then
                         If CamInfo(i).TriggerIn1 Then
                             lvAllCameraStatus.Items.Item(lvAllCameraStatus.Items.Count - 1).SubItems.Add(m_sStatusString(9))

@@ -399,13 +399,13 @@ Partial Public Class frmMain
                     If SysInfo.IsAllRecord Then
                         ' OEM_MODEL decides which of the two all-record buttons is in use. The
                         ' other one is not touched here.
-                        If OEM_MODEL = "NC Monitor JP" Then
+                        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                             HandleBtnBitmap(cmdAllRecordC, BTN_DOWN)
                         Else
                             HandleBtnBitmap(cmdAllRecord, BTN_DOWN)
                         End If
                     Else
-                        If OEM_MODEL = "NC Monitor JP" Then
+                        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                             HandleBtnBitmap(cmdAllRecordC, BTN_UP)
                         Else
                             HandleBtnBitmap(cmdAllRecord, BTN_UP)
@@ -429,7 +429,7 @@ Partial Public Class frmMain
                             End If
 
                             ' Diagonal moves are set only for models other than "NC Monitor JP".
-                            If OEM_MODEL <> "NC Monitor JP" Then
+                            If OEM_MODEL <> MELLAZO_JP_OEM_MODEL Then
                                 HandleBtnBitmap(cmdLeftTop, BTN_UP)
                                 HandleBtnBitmap(cmdRightTop, BTN_UP)
                                 HandleBtnBitmap(cmdLeftBottom, BTN_UP)
@@ -478,7 +478,7 @@ Partial Public Class frmMain
                     HandleBtnBitmap(cmdAudio, BTN_GRAY)
                     HandleBtnBitmap(cmdTalk, BTN_GRAY)
                     HandleBtnBitmap(cmdRecord, BTN_GRAY)
-                    If OEM_MODEL = "NC Monitor JP" Then
+                    If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                         HandleBtnBitmap(cmdAllRecordC, BTN_GRAY)
                     Else
                         HandleBtnBitmap(cmdAllRecord, BTN_GRAY)
@@ -569,7 +569,7 @@ Partial Public Class frmMain
                 HandleBtnBitmap(cmdAudio, BTN_UP)
                 HandleBtnBitmap(cmdTalk, BTN_UP)
                 HandleBtnBitmap(cmdRecord, BTN_UP)
-                If OEM_MODEL = "NC Monitor JP" Then
+                If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                     HandleBtnBitmap(cmdAllRecordC, BTN_UP)
                 Else
                     HandleBtnBitmap(cmdAllRecord, BTN_UP)
@@ -583,7 +583,7 @@ Partial Public Class frmMain
                 HandleBtnBitmap(cmdAudio, BTN_GRAY)
                 HandleBtnBitmap(cmdTalk, BTN_GRAY)
                 HandleBtnBitmap(cmdRecord, BTN_GRAY)
-                If OEM_MODEL = "NC Monitor JP" Then
+                If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                     HandleBtnBitmap(cmdAllRecordC, BTN_GRAY)
                 Else
                     HandleBtnBitmap(cmdAllRecord, BTN_GRAY)

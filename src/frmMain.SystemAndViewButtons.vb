@@ -185,7 +185,7 @@ Partial Public Class frmMain
         Dim Pic As PictureBox
         ' This model draws the all-record state on the alternate picture box cmdAllRecordC. All
         ' five handlers of this button make the same choice.
-        If OEM_MODEL = "NC Monitor JP" Then
+        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
             Pic = cmdAllRecordC
         Else
             Pic = cmdAllRecord
@@ -242,7 +242,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub cmdAllRecord_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAllRecord.MouseDown
         Dim Pic As PictureBox
-        If OEM_MODEL = "NC Monitor JP" Then
+        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
             Pic = cmdAllRecordC
         Else
             Pic = cmdAllRecord
@@ -260,7 +260,7 @@ Partial Public Class frmMain
 
     Private Sub cmdAllRecord_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAllRecord.MouseHover
         Dim Pic As PictureBox
-        If OEM_MODEL = "NC Monitor JP" Then
+        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
             Pic = cmdAllRecordC
         Else
             Pic = cmdAllRecord
@@ -283,7 +283,7 @@ Partial Public Class frmMain
 
     Private Sub cmdAllRecord_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAllRecord.MouseLeave
         Dim Pic As PictureBox
-        If OEM_MODEL = "NC Monitor JP" Then
+        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
             Pic = cmdAllRecordC
         Else
             Pic = cmdAllRecord
@@ -306,7 +306,7 @@ Partial Public Class frmMain
 
     Private Sub cmdAllRecord_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAllRecord.MouseUp
         Dim Pic As PictureBox
-        If OEM_MODEL = "NC Monitor JP" Then
+        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
             Pic = cmdAllRecordC
         Else
             Pic = cmdAllRecord

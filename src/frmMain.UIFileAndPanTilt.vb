@@ -143,7 +143,7 @@ Partial Public Class frmMain
                         picUnable = cmdRecord
                     Case 16
                         ' Only one of the two record-all buttons is laid out; the other is hidden.
-                        If OEM_MODEL = "NC Monitor JP" Then
+                        If OEM_MODEL = MELLAZO_JP_OEM_MODEL Then
                             picUnable = cmdAllRecordC
                             cmdAllRecord.Visible = False
                         Else
@@ -224,7 +224,7 @@ Partial Public Class frmMain
             ' Without ui.ulv no panel or button is positioned; only the model and a few button
             ' visibilities are reset.
             MsgBox("Not finder the ui.ulv!!!!", MsgBoxStyle.OkOnly, "Wrong")
-            OEM_MODEL = "General"
+            OEM_MODEL = GENERAL_OEM_MODEL
             cmdAllRecordC.Visible = False
             cmdTriggerOut.Visible = True
             cmdLeftTop.Visible = True
@@ -325,7 +325,7 @@ ErrorHandle:
             ID = CInt(m_iCamNo(cg))
             ' For that one model the status is in column 2 rather than 3, which is also why
             ' location is not written to column 2 below.
-            If OEM_MODEL <> "Hawking" Then
+            If OEM_MODEL <> HAWKING_OEM_MODEL Then
                 Status = lvAllCameraStatus.Items(cg).SubItems(3).Text
             Else
                 Status = lvAllCameraStatus.Items(cg).SubItems(2).Text
@@ -432,7 +432,7 @@ ErrorHandle:
                     ss5 = Mid(s(ni), cgg + 2)
                     CamInfo(ID).Location = TextEncode(ss5)
                 End If
-                If OEM_MODEL <> "Hawking" Then
+                If OEM_MODEL <> HAWKING_OEM_MODEL Then
                     lvAllCameraStatus.Items(cg).SubItems(2).Text = CamInfo(ID).Location
                 End If
 
