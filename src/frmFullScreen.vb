@@ -122,7 +122,7 @@ Public Class frmFullScreen
         skCam(15) = AxSkinForm15
 
 
-        For i As Integer = 0 To 15
+        For i As Integer = 0 To MAX_NUMBER_OF_CAMERAS - 1
             ' All 16 border skins load the same Camera.skn from the application folder.
             skCam(i).SkinPath = My.Application.Info.DirectoryPath & "\Camera.skn"
         Next
@@ -135,7 +135,7 @@ Public Class frmFullScreen
     ''' panels. Assigned and unassigned slots are treated the same.
     ''' </summary>
     Public Sub PutViewHWnd(ByVal iMode As Integer)
-        For i As Integer = 0 To 15
+        For i As Integer = 0 To MAX_NUMBER_OF_CAMERAS - 1
             If iMode = 0 Then
                 frmMain.Cam(i).PreviewHWND = frmMain.Cambg(i).Handle
             Else
@@ -160,7 +160,7 @@ Public Class frmFullScreen
             Exit Sub
         End If
 
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             swTop = skCam(i).SkinObject.FindObject("Top")
             swBottom = skCam(i).SkinObject.FindObject("Bottom")
             swLeft = skCam(i).SkinObject.FindObject("Left")
@@ -243,7 +243,7 @@ Public Class frmFullScreen
         iHeight = Me.Size.Height
 
         'set every object visible property False
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             ' Hidden panels are shrunk to 1x1 so that none of them overlaps the single full-size
             ' panel.
             Cambg(i).Width = 1
@@ -276,7 +276,7 @@ Public Class frmFullScreen
         iNewHeight = Me.Size.Height / 2
 
 
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             Cambg(i).Visible = False
         Next
 
@@ -335,7 +335,7 @@ Public Class frmFullScreen
         iNewWidth = Me.Size.Width / 3
         iNewHeight = Me.Size.Height / 3
 
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             Cambg(i).Visible = False
         Next
 
@@ -402,7 +402,7 @@ Public Class frmFullScreen
         iNewWidth = Me.Size.Width / 4
         iNewHeight = Me.Size.Height / 4
 
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             Cambg(i).Visible = False
         Next
         iStart = 0

@@ -375,19 +375,19 @@ Partial Public Class frmMain
                     lvDatesSchedule.Items.Add(Trim(i + 1))
                     ' Date ranges are stored in flat arrays with 5 slots per camera. Entry i of
                     ' camera c sits at i + 5 * c, so entry 0 of camera 2 is index 10.
-                    lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStartDate(i + (5 * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
-                    lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStopDate(i + (5 * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
+                    lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStartDate(i + (MAX_NUMBER_OF_DATES * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
+                    lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStopDate(i + (MAX_NUMBER_OF_DATES * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
                 Next
             End If
         ElseIf iSel > -1 Then
             ' With no camera chosen the weekly list is left as it was, as the dates list is.
-            For i = 0 To 47
+            For i = 0 To MAX_NUMBER_OF_DAYS - 1
                 ' Day tab 0 is selected on every pass, so the list always shows day 0 when this
                 ' loop fills it.
                 tabDaysSchedule.SelectedIndex = 0
                 ' Weekly slots are stored flat as 48 per day and 7 days per camera. Only day 0 is
                 ' loaded here, at camera * 336 + i. For example, camera 1, slot 5 is index 341.
-                lvDaysSchedule.Items(i).Checked = m_bDaysSch(m_iCamNo(iSel) * 48 * 7 + (i))
+                lvDaysSchedule.Items(i).Checked = m_bDaysSch(m_iCamNo(iSel) * MAX_NUMBER_OF_DAYS * 7 + (i))
             Next
         End If
     End Sub
@@ -399,7 +399,7 @@ Partial Public Class frmMain
     Private Sub btnFetchTemp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFetchTemp.Click
         Dim i As Int32
         If SysInfo.CamCount > 0 And lvDaysSchedule.Items.Count > 0 Then
-            For i = 0 To 47
+            For i = 0 To MAX_NUMBER_OF_DAYS - 1
                 m_bTmpDays(i) = lvDaysSchedule.Items(i).Checked
             Next
         End If
@@ -411,7 +411,7 @@ Partial Public Class frmMain
     Private Sub btnPasteTemp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPasteTemp.Click
         Dim i As Int32
         If SysInfo.CamCount > 0 And lvDaysSchedule.Items.Count > 0 Then
-            For i = 0 To 47
+            For i = 0 To MAX_NUMBER_OF_DAYS - 1
                 lvDaysSchedule.Items(i).Checked = m_bTmpDays(i)
             Next
         End If
@@ -423,7 +423,7 @@ Partial Public Class frmMain
     Private Sub btnClearTemp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearTemp.Click
         Dim i As Int32
         If SysInfo.CamCount > 0 And lvDaysSchedule.Items.Count > 0 Then
-            For i = 0 To 47
+            For i = 0 To MAX_NUMBER_OF_DAYS - 1
                 lvDaysSchedule.Items(i).Checked = False
             Next
         End If

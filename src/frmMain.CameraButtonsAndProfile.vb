@@ -382,7 +382,7 @@ Partial Public Class frmMain
 
             ' All 16 camera slots are stopped and cleared, not just CamCount of them. The
             ' one-second wait under the wait cursor comes before ClearCamera.
-            For I = 0 To 15
+            For I = 0 To MAX_NUMBER_OF_CAMERAS - 1
                 CamStop(I)
             Next
 
@@ -391,7 +391,7 @@ Partial Public Class frmMain
             Sleep(1000)
             Me.Cursor = Cursors.Default
 
-            For I = 0 To 15
+            For I = 0 To MAX_NUMBER_OF_CAMERAS - 1
                 ClearCamera(I)
                 m_iCamNo(I) = I
                 CamInfo(I).Index = I
@@ -401,11 +401,11 @@ Partial Public Class frmMain
 
             ' The schedule tables are reset over their fixed sizes: 80 start/stop dates and 5376
             ' day flags (indexes 0 to 5375).
-            For I = 0 To 79
+            For I = 0 To MAX_NUMBER_OF_DATES * MAX_NUMBER_OF_CAMERAS - 1
                 m_dStartDate(I) = Now
                 m_dStopDate(I) = Now
             Next I
-            For I = 0 To 5375
+            For I = 0 To MAX_NUMBER_OF_DAYS * 7 * MAX_NUMBER_OF_CAMERAS - 1
                 m_bDaysSch(I) = False
             Next I
 
@@ -537,7 +537,7 @@ Partial Public Class frmMain
 
 
         ' At most five dated schedules are allowed. A sixth attempt shows message 17.
-        If lvDatesSchedule.Items.Count < 5 Then
+        If lvDatesSchedule.Items.Count < MAX_NUMBER_OF_DATES Then
 
             ' The flag is cleared before the dialog opens, so a row is added only if
             ' frmAddDateSchedule sets it back to True.

@@ -74,7 +74,7 @@ Partial Public Class frmMain
     ''' 5 = trigger input. Indexes outside 0-15 and events during close are dropped.
     ''' </summary>
     Private Sub HandleCameraEvent(ByVal iCam As Integer, ByVal p1 As Integer, ByVal p2 As Integer)
-        If iCam >= 0 And iCam < 16 Then
+        If iCam >= 0 And iCam < MAX_NUMBER_OF_CAMERAS Then
             If Not m_bClose Then
                 Dim iResult As Integer
                 If p1 = 1 Then

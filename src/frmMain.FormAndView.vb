@@ -12,7 +12,7 @@ Partial Public Class frmMain
         Cam = New AxULVIEWACTIVEXLib.AxULV() {Cam0, Cam1, Cam2, Cam3, Cam4, Cam5, Cam6, Cam7, Cam8, Cam9, Cam10, Cam11, Cam12, Cam13, Cam14, Cam15}
         Cambg = New Panel() {vpCam0, vpCam1, vpCam2, vpCam3, vpCam4, vpCam5, vpCam6, vpCam7, vpCam8, vpCam9, vpCam10, vpCam11, vpCam12, vpCam13, vpCam14, vpCam15}
         skCam = New AxACTIVESKINLib.AxSkinForm() {AxSkinForm0, AxSkinForm1, AxSkinForm2, AxSkinForm3, AxSkinForm4, AxSkinForm5, AxSkinForm6, AxSkinForm7, AxSkinForm8, AxSkinForm9, AxSkinForm10, AxSkinForm11, AxSkinForm12, AxSkinForm13, AxSkinForm14, AxSkinForm15}
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             m_iCamNo(i) = i
             CamInfo(i).Index = i
             skCam(i).SkinPath = My.Application.Info.DirectoryPath & "\Camera.skn"
@@ -34,7 +34,7 @@ Partial Public Class frmMain
         End If
 
         ' One row for each half hour of the day tab.
-        For i = 0 To 47
+        For i = 0 To MAX_NUMBER_OF_DAYS - 1
             lvDaysSchedule.Items.Add(Format(i \ 2, "00") & ":" & Format((i Mod 2) * 30, "00"))
         Next
 
@@ -74,7 +74,7 @@ Partial Public Class frmMain
         For Each oTimer As Object In components.Components
             If TypeOf oTimer Is Timer Then oTimer.Enabled = False
         Next
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             Cam(i).StopAudioTalk()
             Cam(i).StopAudioListen()
             Cam(i).StopRecord()
@@ -245,7 +245,7 @@ Partial Public Class frmMain
         Dim iNewWidth As Integer = palView.ClientSize.Width \ iColumns
         Dim iNewHeight As Integer = palView.ClientSize.Height \ iColumns
 
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             Cambg(i).Visible = False
         Next
         iStart = (CamInfo(iCam).Index \ (iColumns * iColumns)) * iColumns * iColumns
@@ -274,7 +274,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             If i = iCam And SysInfo.ViewMode <> 0 And SysInfo.ViewMode <> 4 Then
                 szActive = "BgColor 255 -"
             Else
@@ -299,7 +299,7 @@ Partial Public Class frmMain
     ''' </summary>
     Public Sub PutViewHWnd()
         Dim i As Integer
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             Cam(i).PreviewHWND = Cambg(i).Handle
         Next
     End Sub
@@ -411,7 +411,7 @@ Partial Public Class frmMain
             SysInfo.RecycleSize = nudRecycleSize.Minimum
         End If
         nudRecycleSize.Value = SysInfo.RecycleSize
-        For i = 0 To 15
+        For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
             chkRecycle(i).Enabled = i < SysInfo.CamCount
             chkRecycle(i).Checked = i < SysInfo.CamCount AndAlso CamInfo(m_iCamNo(i)).EnableRecycle
         Next

@@ -307,17 +307,17 @@ Partial Public Class frmMain
                 For m = 0 To m_iTotalDatesSch(i) - 1
                     mycount = PetchString(buff, temp, "DatesSchStart" + Trim(m.ToString), 1)
                     If mycount <> "" Then
-                        m_dStartDate(m + 5 * i) = Trim(mycount)
+                        m_dStartDate(m + MAX_NUMBER_OF_DATES * i) = Trim(mycount)
                     Else
                         ' A missing start or stop date becomes the current time, which gives an
                         ' empty range.
-                        m_dStartDate(m + 5 * i) = Now
+                        m_dStartDate(m + MAX_NUMBER_OF_DATES * i) = Now
                     End If
                     mycount = PetchString(buff, temp, "DatesSchStop" + Trim(m.ToString), 1)
                     If mycount <> "" Then
-                        m_dStopDate(m + 5 * i) = Trim(mycount)
+                        m_dStopDate(m + MAX_NUMBER_OF_DATES * i) = Trim(mycount)
                     Else
-                        m_dStopDate(m + 5 * i) = Now
+                        m_dStopDate(m + MAX_NUMBER_OF_DATES * i) = Now
                     End If
                 Next
                 ' 336 flags per camera, which is 48 per day times 7 days. Camera i starts at 336 *
@@ -325,9 +325,9 @@ Partial Public Class frmMain
                 For m = 0 To 335
                     mycount = PetchString(buff, temp, "DaysEnable" + Trim(m.ToString), 2)
                     If mycount <> "" Then
-                        m_bDaysSch(m + 48 * i * 7) = Trim(mycount)
+                        m_bDaysSch(m + MAX_NUMBER_OF_DAYS * i * 7) = Trim(mycount)
                     Else
-                        m_bDaysSch(m + 48 * i * 7) = False
+                        m_bDaysSch(m + MAX_NUMBER_OF_DAYS * i * 7) = False
                     End If
                 Next
 

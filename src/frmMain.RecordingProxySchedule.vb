@@ -298,15 +298,15 @@ Partial Public Class frmMain
                             dStartDate = CDate(Trim(lvDatesSchedule.Items(i).SubItems(1).Text))
                             dStopDate = CDate(Trim(lvDatesSchedule.Items(i).SubItems(2).Text))
 
-                            m_dStartDate(i + (5 * m_iCamNo(j))) = dStartDate
-                            m_dStopDate(i + (5 * m_iCamNo(j))) = dStopDate
+                            m_dStartDate(i + (MAX_NUMBER_OF_DATES * m_iCamNo(j))) = dStartDate
+                            m_dStopDate(i + (MAX_NUMBER_OF_DATES * m_iCamNo(j))) = dStopDate
                         Next 'i
                     End If
                 Else
-                    For i = 0 To 47
+                    For i = 0 To MAX_NUMBER_OF_DAYS - 1
                         ' Each camera owns 7 * 48 = 336 day flags, 48 per weekday tab. E.g. camera
                         ' 1, tab 2, item 10 is 336 + 96 + 10 = 442. The list must hold 48 items.
-                        m_bDaysSch(m_iCamNo(j) * 48 * 7 + (tabDaysSchedule.SelectedIndex * 48) + i) = lvDaysSchedule.Items.Item(i).Checked
+                        m_bDaysSch(m_iCamNo(j) * MAX_NUMBER_OF_DAYS * 7 + (tabDaysSchedule.SelectedIndex * MAX_NUMBER_OF_DAYS) + i) = lvDaysSchedule.Items.Item(i).Checked
                     Next
                 End If
 
@@ -340,8 +340,8 @@ Partial Public Class frmMain
                         lvDatesSchedule.Items.Add(Trim(CStr(i + 1)))
                         ' m_iCamNo(cboSchedule.SelectedIndex) is iCamNo, so this reads the same
                         ' 5-slot block that btnApplySchedule_Click writes.
-                        lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStartDate(i + (5 * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
-                        lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStopDate(i + (5 * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
+                        lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStartDate(i + (MAX_NUMBER_OF_DATES * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
+                        lvDatesSchedule.Items(lvDatesSchedule.Items.Count - 1).SubItems.Add(m_dStopDate(i + (MAX_NUMBER_OF_DATES * m_iCamNo(cboSchedule.SelectedIndex))).ToString)
                     Next
                 End If
             End If

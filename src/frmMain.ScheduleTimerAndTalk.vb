@@ -31,11 +31,11 @@ Partial Public Class frmMain
                             ' For example, camera 2 range 1 is entry 11, so a camera can hold no
                             ' more than five ranges without running into the next camera's
                             ' entries.
-                            dStart = m_dStartDate(nRecType + m_iCamNo(i) * 5)
+                            dStart = m_dStartDate(nRecType + m_iCamNo(i) * MAX_NUMBER_OF_DATES)
                             ' A range starts recording only when start <= now <= stop, with both
                             ' ends inclusive.
                             If dStart <= Now() Then   '是否有符合攝影機行事曆錄影的時間
-                                dStart = m_dStopDate(nRecType + m_iCamNo(i) * 5)
+                                dStart = m_dStopDate(nRecType + m_iCamNo(i) * MAX_NUMBER_OF_DATES)
                                 If dStart >= Now() Then
                                     bStart = CheckOneCameraRecordSpace(m_iCamNo(i))
                                     If bStart = True Then
@@ -74,7 +74,7 @@ Partial Public Class frmMain
                         ' The weekly table is flat: 7 * 48 slots per camera, then 48 per weekday,
                         ' with Sunday as 0. For example, camera 1, Tuesday, slot 29 gives 336 + 96
                         ' + 29 = 461.
-                        If m_bDaysSch(m_iCamNo(i) * 48 * 7 + iWeekDay * 48 + iSchIndex) = True Then
+                        If m_bDaysSch(m_iCamNo(i) * MAX_NUMBER_OF_DAYS * 7 + iWeekDay * MAX_NUMBER_OF_DAYS + iSchIndex) = True Then
                             ScheduleInfo(m_iCamNo(i)).Type = 1
                             ' Index holds the flat table position, while the stop check uses only
                             ' DayOfWeek and IndexOfDay.
@@ -89,7 +89,7 @@ Partial Public Class frmMain
                         If ScheduleInfo(m_iCamNo(i)).Type = 0 Then
                             ' Index here is the date-range number within the camera's five
                             ' entries, not the flat weekly index.
-                            dStart = m_dStopDate(ScheduleInfo(m_iCamNo(i)).Index + m_iCamNo(i) * 5)
+                            dStart = m_dStopDate(ScheduleInfo(m_iCamNo(i)).Index + m_iCamNo(i) * MAX_NUMBER_OF_DATES)
                             If dStart <= Now() Then
                                 CamStopRecord(m_iCamNo(i), 1, 0, 0)
                             End If
@@ -134,10 +134,10 @@ Partial Public Class frmMain
         nCamera = cboSchedule.SelectedIndex
         nWeekDay = tabDaysSchedule.SelectedIndex
         If SysInfo.CamCount > 0 And lvDaysSchedule.Items.Count > 0 Then
-            For nIndex = 0 To 47
+            For nIndex = 0 To MAX_NUMBER_OF_DAYS - 1
                 ' 2 * 24 * 7 equals the 48 * 7 stride used by the schedule timer. The list must
                 ' hold at least 48 items, one per half-hour slot.
-                lvDaysSchedule.Items.Item(nIndex).Checked = m_bDaysSch(m_iCamNo(nCamera) * 2 * 24 * 7 + nWeekDay * 48 + nIndex)
+                lvDaysSchedule.Items.Item(nIndex).Checked = m_bDaysSch(m_iCamNo(nCamera) * MAX_NUMBER_OF_DAYS * 7 + nWeekDay * MAX_NUMBER_OF_DAYS + nIndex)
             Next nIndex
         End If
     End Sub

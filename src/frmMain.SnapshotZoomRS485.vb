@@ -41,7 +41,7 @@ Partial Public Class frmMain
 
             ' This always walks slots 0 to 15 whatever CamCount says, so Cam and CamInfo need at
             ' least 16 entries.
-            For i = 0 To 15
+            For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
                 If CamInfo(i).IsAssign Then
 
                     ' Each camera gets its own folder named

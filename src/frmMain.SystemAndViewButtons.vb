@@ -625,7 +625,7 @@ Partial Public Class frmMain
 
                 ' Audio talk is stopped on all 16 controls before cycling, whatever CamCount is.
                 ' The grid buttons restart talk for the active camera when the scan ends.
-                For i = 0 To 15
+                For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
                     Cam(i).StopAudioTalk()
                 Next
                 SysInfo.ViewMode = 4

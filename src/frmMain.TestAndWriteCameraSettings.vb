@@ -222,28 +222,28 @@ Partial Public Class frmMain
                 'DatesScheduleStart
                 sBuf = modFunction.PetchString(gIni, sSection, "DatesSchStart" & Trim(j.ToString), 1)
                 If sBuf <> "" Then
-                    m_dStartDate(j + (5 * i)) = Trim(sBuf)
+                    m_dStartDate(j + (MAX_NUMBER_OF_DATES * i)) = Trim(sBuf)
                 Else
                     ' A missing date falls back to the time of loading.
-                    m_dStartDate(j + (5 * i)) = Now
+                    m_dStartDate(j + (MAX_NUMBER_OF_DATES * i)) = Now
                 End If
                 'DatesScheduleStop
                 sBuf = modFunction.PetchString(gIni, sSection, "DatesSchStop" & Trim(j.ToString), 1)
                 If sBuf <> "" Then
-                    m_dStopDate(j + (5 * i)) = Trim(sBuf)
+                    m_dStopDate(j + (MAX_NUMBER_OF_DATES * i)) = Trim(sBuf)
                 Else
-                    m_dStopDate(j + (5 * i)) = Now
+                    m_dStopDate(j + (MAX_NUMBER_OF_DATES * i)) = Now
                 End If
             Next
             ' Each camera has 48 * 7 = 336 day flags, at index j + 336 * i. Camera 1 starts at
             ' index 336.
-            For j = 0 To 48 * 7 - 1
+            For j = 0 To MAX_NUMBER_OF_DAYS * 7 - 1
                 ' days enable
                 sBuf = modFunction.PetchString(gIni, sSection, "DaysEnable" & Trim(j.ToString), 2)
                 If sBuf <> "" Then
-                    m_bDaysSch(j + ((48 * i) * 7)) = Trim(sBuf)
+                    m_bDaysSch(j + ((MAX_NUMBER_OF_DAYS * i) * 7)) = Trim(sBuf)
                 Else
-                    m_bDaysSch(j + ((48 * i) * 7)) = False
+                    m_bDaysSch(j + ((MAX_NUMBER_OF_DAYS * i) * 7)) = False
                 End If
             Next
             ' These runtime states are never written to the file, so every load resets them.
@@ -331,14 +331,14 @@ ErrorHandler:
             ' next camera's dates.
             For j = 0 To m_iTotalDatesSch(k) - 1
                 'DatesScheduleStart
-                gIni += PasteString("DatesSchStart" & Trim(j), 1, m_dStartDate(j + 5 * m_iCamNo(i)).ToString)
+                gIni += PasteString("DatesSchStart" & Trim(j), 1, m_dStartDate(j + MAX_NUMBER_OF_DATES * m_iCamNo(i)).ToString)
                 'DatesScheduleStop
-                gIni += PasteString("DatesSchStop" & Trim(j), 1, m_dStopDate(j + 5 * m_iCamNo(i)).ToString)
+                gIni += PasteString("DatesSchStop" & Trim(j), 1, m_dStopDate(j + MAX_NUMBER_OF_DATES * m_iCamNo(i)).ToString)
             Next
             ' Uses the same 336-flags-per-camera layout as the load.
-            For j = 0 To 48 * 7 - 1
+            For j = 0 To MAX_NUMBER_OF_DAYS * 7 - 1
                 ' days enable
-                gIni += PasteString("DaysEnable" & Trim(j), 2, CStr(m_bDaysSch(j + (48 * (m_iCamNo(i)) * 7))))
+                gIni += PasteString("DaysEnable" & Trim(j), 2, CStr(m_bDaysSch(j + (MAX_NUMBER_OF_DAYS * (m_iCamNo(i)) * 7))))
             Next
 
             'UserName
