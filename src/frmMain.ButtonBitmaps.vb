@@ -22,7 +22,6 @@ Partial Public Class frmMain
         Dim nIndex As Integer = 0
         Dim nID As Integer = 0
         Dim strFileName As String = ""
-        Dim Ret As Boolean = True
 
         '读取UI字幕文件要处理
         If SysInfo.ReadUIFile Then
@@ -733,9 +732,9 @@ Partial Public Class frmMain
             End Select
         End If
 
-        ' Ret is never changed, so reaching this line means the built-in branch set an image and
-        ' the result is True. The skin branch always returns before this line.
-        Return Ret
+        ' Reaching this line means the built-in branch set an image. The skin branch always
+        ' returns before this line.
+        Return True
     End Function
 
 End Class

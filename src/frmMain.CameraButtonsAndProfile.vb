@@ -351,7 +351,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnLoad_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnLoad.Click
-        Dim I, R, iRet As Integer
+        Dim I, R As Integer
 
 
         OpenFileDialog.Filter = "INI File(*.ini)|*.ini"

@@ -428,7 +428,7 @@ Partial Public Class frmMain
         Dim Fso As New FileSystemObject
         Dim dFolderSize As Double
         Dim dCameraSize As Double
-        Dim sTemp, sCamPath, sTempPath As String
+        Dim sTemp, sCamPath As String
         Dim sRecordPath As String
         Dim fdr As Folder
         Dim dFolderUsedSize As Double
@@ -474,7 +474,6 @@ Partial Public Class frmMain
     Public Function CheckTotalRecordSpace(ByVal iTotalCam As Integer, ByVal iFolderSize As Integer) As Boolean
         Dim Fso As New FileSystemObject
         Dim lpdLong As Integer
-        Dim iCamNo As Integer
         Dim drv As IO.DriveInfo
         Dim sTemp As String
         Dim sRecordPath As String
@@ -530,8 +529,6 @@ Partial Public Class frmMain
         Dim Fso As New FileSystemObject
         Dim lpdLong As Integer
         Dim dTotalFolderSize As Double = 0
-        Dim dCurrentCamSize As Double
-        Dim iCamNo As Integer
         Dim drv As IO.DriveInfo
         Dim sTemp As String
         Dim sRecordPath As String

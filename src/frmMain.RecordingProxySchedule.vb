@@ -29,9 +29,7 @@ Partial Public Class frmMain
         Dim strMotion As String
         Dim intPos As Integer
         Dim strScheduleText As String
-        Dim i As Integer
         Dim strTemp() As String
-        Dim MaxCam As Integer
         Dim iOldRecycleSize As Integer
 
         If My.Computer.FileSystem.DirectoryExists(lblRecordPath.Text) Then
@@ -324,7 +322,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cboSchedule_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSchedule.SelectedIndexChanged
-        Dim i, iCamNo, j As Integer
+        Dim i, iCamNo As Integer
 
         If SysInfo.CamCount > 0 Then
             ' Shows the dates tab, since only the dates list is reloaded for the new camera.

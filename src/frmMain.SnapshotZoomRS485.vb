@@ -1,4 +1,3 @@
-Imports UV.Stamp
 Imports System.IO
 Imports System.Data.SqlClient
 Imports System.Collections.Generic
@@ -11,7 +10,6 @@ Partial Public Class frmMain
 
 #Region "Control Event Handling"
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
-#Disable Warning BC42105 ' Function doesn't return a value on all code paths
 
     Private Sub cmdAllSnapshot_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdAllSnapshot.Click
         ' And does not short-circuit, so CamInfo(SysInfo.ActiveCam) is read even when CamCount is
@@ -22,7 +20,6 @@ Partial Public Class frmMain
             Dim SnapshotFilePath As String
             Dim ImagoTempChar As String
             Dim ImagoPath As String
-            Dim ImagoPathTemp As String
             ' RecordPath must not be empty, because Substring(Length - 1) throws on an empty
             ' string.
             ImagoTempChar = SysInfo.RecordPath.Substring(SysInfo.RecordPath.Length - 1)

@@ -83,7 +83,6 @@ Partial Public Class frmMain
 
 #Region "Public Declarations"
 
-    Dim instance As InvalidOperationException
     ''' <summary>
     ''' Boolean fields start as False, so each of these flags is off until code sets it. Because
     ''' they are Public, other forms in the program can read and change them as well as frmMain.

@@ -11,7 +11,7 @@ Module modFunction
         ' when the section or ID is missing, the type letter differs, or the value never closes.
         ' Example: under [Cam1], a line of Tab & Name=s"Door" with nType 1 gives "Door".
         Dim strContent, LastString, tmpString, tmpString2, tmpString3, SearchTitle As String
-        Dim iLenContent, i, JSTR, k As Integer
+        Dim iLenContent, i As Integer
         Dim bDataFound, bCloseSection As Boolean
         Dim tmpArray() As String
         Dim tmpArray1() As String
@@ -36,7 +36,6 @@ Module modFunction
             cr(0) = Chr(13)
             tmpArray1 = tmpArray(i).Split(cr)
             tmpString = tmpArray1(0)
-            Trim(tmpString)
 
             got_str = False
             If bDataFound = True Then
@@ -75,7 +74,6 @@ Module modFunction
                     End If
                 ElseIf bCloseSection = True Then
 
-                    tmpString = tmpString
                     ReDim cr(0)
                     cr(0) = Chr(61)
                     tmpArray2 = tmpString.Split(cr)
@@ -87,12 +85,7 @@ Module modFunction
                         ' indent is ignored.
                         tmpArray3 = tmpArray2(0).Split(cr)
 
-                        Dim mArray3 As String
-                        mArray3 = tmpArray3(0)
-                        Trim(mArray3)
-
                         tmpString2 = tmpArray3(tmpArray3.Length - 1)
-                        Trim(tmpString2)
 
                         If tmpString2 = sID Then
 
@@ -173,7 +166,7 @@ Module modFunction
     '-- Decode Information to normal string s --
     Public Function URLDecode(ByVal strIn As String) As String
         Dim strOut As String
-        Dim lngLoop, lngLen As Integer
+        Dim lngLoop As Integer
         Dim strChar As String
 
         strOut = ""
