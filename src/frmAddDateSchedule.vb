@@ -101,7 +101,7 @@ Public Class frmAddDateSchedule
 
         If My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\language.ulv") Then
             sBuff = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath & "\language.ulv")
-            sID = PetchString(sBuff, "General", "ID", 1)
+            sID = FetchString(sBuff, "General", "ID", 1)
             ' A file whose General ID is not "Language" leaves the designer texts in place.
             If sID <> "" Then
                 If Trim(sID) = "Language" Then
@@ -112,25 +112,25 @@ Public Class frmAddDateSchedule
             Else
                 Exit Function
             End If
-            sID = PetchString(sBuff, Me.Name, "Title", 1)
+            sID = FetchString(sBuff, Me.Name, "Title", 1)
             If sID <> "" Then
                 Me.Text = Trim(sID)
             Else
                 Me.Text = "Add new schedule"
             End If
-            sID = PetchString(sBuff, Me.Name, "grpStart", 1)
+            sID = FetchString(sBuff, Me.Name, "grpStart", 1)
             If sID <> "" Then
                 Me.grpStart.Text = sID
             Else
                 Me.grpStart.Text = "Start"
             End If
-            sID = PetchString(sBuff, Me.Name, "grpStop", 1)
+            sID = FetchString(sBuff, Me.Name, "grpStop", 1)
             If sID <> "" Then
                 Me.grpStop.Text = sID
             Else
                 Me.grpStop.Text = "Stop"
             End If
-            sID = PetchString(sBuff, Me.Name, "lblDate", 1)
+            sID = FetchString(sBuff, Me.Name, "lblDate", 1)
             If sID <> "" Then
                 Me.lblDate1.Text = sID
                 Me.lblDate2.Text = sID
@@ -138,7 +138,7 @@ Public Class frmAddDateSchedule
                 Me.lblDate1.Text = "Date"
                 Me.lblDate2.Text = "Date"
             End If
-            sID = PetchString(sBuff, Me.Name, "lblHour", 1)
+            sID = FetchString(sBuff, Me.Name, "lblHour", 1)
             If sID <> "" Then
                 Me.lblHour1.Text = sID
                 Me.lblHour2.Text = sID
@@ -146,7 +146,7 @@ Public Class frmAddDateSchedule
                 Me.lblHour1.Text = "Hour"
                 Me.lblHour2.Text = "Hour"
             End If
-            sID = PetchString(sBuff, Me.Name, "lblMinute", 1)
+            sID = FetchString(sBuff, Me.Name, "lblMinute", 1)
             If sID <> "" Then
                 Me.lblMinute1.Text = sID
                 Me.lblMinute2.Text = sID
@@ -154,13 +154,13 @@ Public Class frmAddDateSchedule
                 Me.lblMinute1.Text = "Minute"
                 Me.lblMinute2.Text = "Minute"
             End If
-            sID = PetchString(sBuff, Me.Name, "btnOK", 1)
+            sID = FetchString(sBuff, Me.Name, "btnOK", 1)
             If sID <> "" Then
                 Me.btnOK.Text = sID
             Else
                 Me.btnOK.Text = "OK"
             End If
-            sID = PetchString(sBuff, Me.Name, "btnCancel", 1)
+            sID = FetchString(sBuff, Me.Name, "btnCancel", 1)
             If sID <> "" Then
                 Me.btnCancel.Text = sID
             Else

@@ -640,7 +640,7 @@ Public Class frmFullScreen
 
         If My.Computer.FileSystem.FileExists(My.Application.Info.DirectoryPath & "\language.ulv") Then
             sBuf = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath & "\language.ulv")
-            sTemp = PetchString(sBuf, "General", "ID", 1)
+            sTemp = FetchString(sBuf, "General", "ID", 1)
             If sTemp <> "" Then
                 If Trim(sTemp) <> "Language" Then
                     ReadLanguageFile = 2
@@ -651,7 +651,7 @@ Public Class frmFullScreen
                 Exit Function
             End If
 
-            sTemp = PetchString(sBuf, "frmFullScreen", "btnReturn", 1)
+            sTemp = FetchString(sBuf, "frmFullScreen", "btnReturn", 1)
             If sTemp <> "" Then
                 mnuFullScreen.Items(0).Text = Trim(sTemp)
             Else

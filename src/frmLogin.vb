@@ -2,7 +2,7 @@ Public Class frmLogin
 
     Dim m_bFirst As Boolean
 
-    Public m_sString1 As String
+    Public m_sCameraHost As String
 
     Private Sub frmLogin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         m_bFirst = True
@@ -67,7 +67,7 @@ Public Class frmLogin
             Dim Language As String
             Language = My.Computer.FileSystem.ReadAllText(My.Application.Info.DirectoryPath & "\language.ulv")
             Dim sString As String
-            sString = PetchString(Language, "General", "ID", 1)
+            sString = FetchString(Language, "General", "ID", 1)
             If sString <> "" Then
                 If Trim(sString) <> "Language" Then
                     Return 2
@@ -76,40 +76,40 @@ Public Class frmLogin
                 Return 2
             End If
 
-            sString = PetchString(Language, "frmLogin", "Title", 1)
+            sString = FetchString(Language, "frmLogin", "Title", 1)
             If sString <> "" Then
                 Me.Text = Trim(sString)
             Else
                 Me.Text = "Login"
             End If
-            ' m_sString1 must be set before the form loads. The prefix is added only when a valid
+            ' m_sCameraHost must be set before the form loads. The prefix is added only when a valid
             ' language file exists.
             If SysInfo.LoginMode = 2 Then
-                Me.Text = m_sString1 & "   " & Me.Text
+                Me.Text = m_sCameraHost & "   " & Me.Text
             End If
 
-            sString = PetchString(Language, "frmLogin", "lblUserName", 1)
+            sString = FetchString(Language, "frmLogin", "lblUserName", 1)
             If sString <> "" Then
                 Me.lblID.Text = Trim(sString)
             Else
                 Me.lblID.Text = "UserName:"
             End If
 
-            sString = PetchString(Language, "frmLogin", "lblPassword", 1)
+            sString = FetchString(Language, "frmLogin", "lblPassword", 1)
             If sString <> "" Then
                 Me.lblPassword.Text = Trim(sString)
             Else
                 Me.lblPassword.Text = "Password:"
             End If
 
-            sString = PetchString(Language, "frmLogin", "btnOK", 1)
+            sString = FetchString(Language, "frmLogin", "btnOK", 1)
             If sString <> "" Then
                 Me.btnOK.Text = sString
             Else
                 Me.btnOK.Text = "OK"
             End If
 
-            sString = PetchString(Language, "frmLogin", "btnCancel", 1)
+            sString = FetchString(Language, "frmLogin", "btnCancel", 1)
             If sString <> "" Then
                 Me.btnCancel.Text = sString
             Else

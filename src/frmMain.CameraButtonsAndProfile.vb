@@ -7,7 +7,7 @@ Partial Public Class frmMain
 #Region "Recoding feature"
 
     Private Sub cmdRecord_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdRecord.Click
-        Dim bHavRecord As Boolean
+        Dim bHaveRecord As Boolean
         Dim I As Integer
 
         ' Every later step reads CamInfo(SysInfo.ActiveCam), so the blocked modes and an empty
@@ -23,18 +23,18 @@ Partial Public Class frmMain
                 CamStopRecord(SysInfo.ActiveCam, 0, 0, 0)
                 HandleBtnBitmap(cmdRecord, BTN_OVER)
 
-                bHavRecord = False
+                bHaveRecord = False
                 If SysInfo.IsAllRecord Then
                     For I = 0 To SysInfo.CamCount - 1
                         If CamInfo(m_iCamNo(I)).IsAssign Then
                             If CamInfo(m_iCamNo(I)).IsRecord Then
-                                bHavRecord = True
+                                bHaveRecord = True
                                 Exit For
                             End If
                         End If
                     Next I
 
-                    If Not bHavRecord Then
+                    If Not bHaveRecord Then
                         SysInfo.IsAllRecord = False
                         HandleBtnBitmap(cmdAllRecord, BTN_UP)
                     End If

@@ -514,7 +514,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Function MainSetting(ByVal gIni As String, ByVal sID As String, ByVal nType As Integer, ByVal sDefault As String) As String
-        MainSetting = Trim(PetchString(gIni, "System", sID, nType))
+        MainSetting = Trim(FetchString(gIni, "System", sID, nType))
         If MainSetting = "" Then MainSetting = sDefault
     End Function
 

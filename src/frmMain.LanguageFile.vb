@@ -31,7 +31,7 @@ Partial Public Class frmMain
 
             ' The ID check runs before any list, tree node or label is touched. A result of 2
             ' therefore leaves all of them empty, and the alarm list stays cleared from above.
-            sValue = PetchString(sFileContent, "General", "ID", 1)
+            sValue = FetchString(sFileContent, "General", "ID", 1)
             If sValue <> "" Then
                 ' Spaces around the ID value are ignored.
                 If Trim(sValue) <> "Language" Then
@@ -41,7 +41,7 @@ Partial Public Class frmMain
                 Return 2
             End If
 
-            sValue = PetchString(sFileContent, "General", "BackColor", 0)
+            sValue = FetchString(sFileContent, "General", "BackColor", 0)
             If sValue <> "" Then
                 ' Val reads the leading number and ignores the rest. For example "120px" gives
                 ' 120, and text with no leading digits gives 0. A value beyond the Integer range
@@ -54,7 +54,7 @@ Partial Public Class frmMain
             ' OEM_MODEL must be set before the column code below, because it picks the widths and
             ' decides which columns exist. The fallback "General" matches neither special model,
             ' so it gives the default widths.
-            sValue = PetchString(sFileContent, "General", "OEM_MODEL", 1)
+            sValue = FetchString(sFileContent, "General", "OEM_MODEL", 1)
             If sValue <> "" Then
                 OEM_MODEL = Trim(sValue)
             Else
@@ -63,7 +63,7 @@ Partial Public Class frmMain
                 MsgBox("Not Find OEM_MODEL", vbOKOnly, "Language file")
             End If
 
-            sValue = PetchString(sFileContent, "General", "ReadUIFile", 2)
+            sValue = FetchString(sFileContent, "General", "ReadUIFile", 2)
             If sValue <> "" Then
                 ' CBool accepts "True" or "False" in any case, or a number, where non-zero is
                 ' True. Any other text raises an error and the method ends through ErrHandler with
@@ -74,7 +74,7 @@ Partial Public Class frmMain
                 MsgBox("Not Find ReadUIFile", vbOKOnly, "Language file")
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "Title", 1)
+            sValue = FetchString(sFileContent, "frmMain", "Title", 1)
             If sValue <> "" Then
                 Me.Text = Trim(sValue)
             Else
@@ -94,7 +94,7 @@ Partial Public Class frmMain
             Else
                 iListWidth = 100
             End If
-            sValue = PetchString(sFileContent, "frmMain", "colIPAddress", 1)
+            sValue = FetchString(sFileContent, "frmMain", "colIPAddress", 1)
             If sValue <> "" Then
                 Me.lvAllCameraStatus.Columns.Add(sValue, iListWidth)
             Else
@@ -108,7 +108,7 @@ Partial Public Class frmMain
             Else
                 iListWidth = 110
             End If
-            sValue = PetchString(sFileContent, "frmMain", "colName", 1)
+            sValue = FetchString(sFileContent, "frmMain", "colName", 1)
             If sValue <> "" Then
                 Me.lvAllCameraStatus.Columns.Add(sValue, iListWidth)
             Else
@@ -124,7 +124,7 @@ Partial Public Class frmMain
             End If
             ' Hawking skips the Location column entirely, not just its width.
             If OEM_MODEL <> HAWKING_OEM_MODEL Then
-                sValue = PetchString(sFileContent, "frmMain", "colLocation", 1)
+                sValue = FetchString(sFileContent, "frmMain", "colLocation", 1)
                 If sValue <> "" Then
                     Me.lvAllCameraStatus.Columns.Add(sValue, iListWidth)
                 Else
@@ -139,7 +139,7 @@ Partial Public Class frmMain
             Else
                 iListWidth = 80
             End If
-            sValue = PetchString(sFileContent, "frmMain", "colLink", 1)
+            sValue = FetchString(sFileContent, "frmMain", "colLink", 1)
             If sValue <> "" Then
                 Me.lvAllCameraStatus.Columns.Add(sValue, iListWidth)
             Else
@@ -153,7 +153,7 @@ Partial Public Class frmMain
             Else
                 iListWidth = 70
             End If
-            sValue = PetchString(sFileContent, "frmMain", "colRecording", 1)
+            sValue = FetchString(sFileContent, "frmMain", "colRecording", 1)
             If sValue <> "" Then
                 Me.lvAllCameraStatus.Columns.Add(sValue, iListWidth)
             Else
@@ -161,7 +161,7 @@ Partial Public Class frmMain
             End If
 
             ' Recycle is 60 wide for every model.
-            sValue = PetchString(sFileContent, "frmMain", "colRecycle", 1)
+            sValue = FetchString(sFileContent, "frmMain", "colRecycle", 1)
             If sValue <> "" Then
                 Me.lvAllCameraStatus.Columns.Add(sValue, 60)
             Else
@@ -174,7 +174,7 @@ Partial Public Class frmMain
             Else
                 iListWidth = 60
             End If
-            sValue = PetchString(sFileContent, "frmMain", "colMotion", 1)
+            sValue = FetchString(sFileContent, "frmMain", "colMotion", 1)
             If sValue <> "" Then
                 Me.lvAllCameraStatus.Columns.Add(sValue, iListWidth)
             Else
@@ -182,7 +182,7 @@ Partial Public Class frmMain
             End If
 
             ' The key is read for every model but only used when the Trig. In column exists.
-            sValue = PetchString(sFileContent, "frmMain", "colTrigIn", 1)
+            sValue = FetchString(sFileContent, "frmMain", "colTrigIn", 1)
             If OEM_MODEL <> MELLAZO_JP_OEM_MODEL Then
                 If sValue <> "" Then
                     Me.lvAllCameraStatus.Columns.Add(sValue, 60)
@@ -193,147 +193,147 @@ Partial Public Class frmMain
 
             ' Slots 0 to 10 of m_sStatusString hold the status words. Each slot's meaning is fixed
             ' by its key, so the index order must match the code that reads them.
-            sValue = PetchString(sFileContent, "frmMain", "strConnect", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strConnect", 1)
             If sValue <> "" Then
                 m_sStatusString(0) = sValue
             Else
                 m_sStatusString(0) = "Conn..."
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strOnLink", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strOnLink", 1)
             If sValue <> "" Then
                 m_sStatusString(1) = sValue
             Else
                 m_sStatusString(1) = "On-Link"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strOffLink", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strOffLink", 1)
             If sValue <> "" Then
                 m_sStatusString(2) = sValue
             Else
                 m_sStatusString(2) = "Off-Link"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strUnauthorized", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strUnauthorized", 1)
             If sValue <> "" Then
                 m_sStatusString(3) = sValue
             Else
                 m_sStatusString(3) = "Unauthorized"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strRec", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strRec", 1)
             If sValue <> "" Then
                 m_sStatusString(4) = sValue
             Else
                 m_sStatusString(4) = "Rec"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strDiskFull", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strDiskFull", 1)
             If sValue <> "" Then
                 m_sStatusString(5) = sValue
             Else
                 m_sStatusString(5) = "Disk full"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strMD", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strMD", 1)
             If sValue <> "" Then
                 m_sStatusString(6) = sValue
             Else
                 m_sStatusString(6) = "MD"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strOn", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strOn", 1)
             If sValue <> "" Then
                 m_sStatusString(7) = sValue
             Else
                 m_sStatusString(7) = "ON"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strTriggerInNA", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strTriggerInNA", 1)
             If sValue <> "" Then
                 m_sStatusString(8) = sValue
             Else
                 m_sStatusString(8) = "N/A"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strTriggerInHigh", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strTriggerInHigh", 1)
             If sValue <> "" Then
                 m_sStatusString(9) = sValue
             Else
                 m_sStatusString(9) = "High"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strTriggerInLow", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strTriggerInLow", 1)
             If sValue <> "" Then
                 m_sStatusString(10) = sValue
             Else
                 m_sStatusString(10) = "Low"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "strCamera", 1)
+            sValue = FetchString(sFileContent, "frmMain", "strCamera", 1)
             If sValue <> "" Then
                 m_sCameraString = sValue
             Else
                 m_sCameraString = "Camera"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodCameraList", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodCameraList", 1)
             If sValue <> "" Then
                 m_sNodeString(0) = sValue
             Else
                 m_sNodeString(0) = "Camera List"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodCameraConfiguration", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodCameraConfiguration", 1)
             If sValue <> "" Then
                 m_sNodeString(1) = sValue
             Else
                 m_sNodeString(1) = "Camera Configuration"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodRecordingConfiguration", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodRecordingConfiguration", 1)
             If sValue <> "" Then
                 m_sNodeString(2) = sValue
             Else
                 m_sNodeString(2) = "Recording Configuration"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodScheduleRecordingConfiguration", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodScheduleRecordingConfiguration", 1)
             If sValue <> "" Then
                 m_sNodeString(3) = sValue
             Else
                 m_sNodeString(3) = "Schedule-Recording Configuration"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodMotionConfiguration", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodMotionConfiguration", 1)
             If sValue <> "" Then
                 m_sNodeString(4) = sValue
             Else
                 m_sNodeString(4) = "Motion Configuration"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodEMailConfiguration", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodEMailConfiguration", 1)
             If sValue <> "" Then
                 m_sNodeString(5) = sValue
             Else
                 m_sNodeString(5) = "EMail Configuration"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodAccount", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodAccount", 1)
             If sValue <> "" Then
                 m_sNodeString(6) = sValue
             Else
                 m_sNodeString(6) = "Account"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodOther", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodOther", 1)
             If sValue <> "" Then
                 m_sNodeString(7) = sValue
             Else
                 m_sNodeString(7) = "Other"
             End If
 
-            sValue = PetchString(sFileContent, "frmMain", "nodAbout", 1)
+            sValue = FetchString(sFileContent, "frmMain", "nodAbout", 1)
             If sValue <> "" Then
                 m_sNodeString(8) = sValue
             Else
@@ -363,7 +363,7 @@ Partial Public Class frmMain
             Me.tvSetting.Nodes(2).Expand()
 
             ' One key labels all seven Apply buttons.
-            sValue = PetchString(sFileContent, "frmMain", "btnApply", 1)
+            sValue = FetchString(sFileContent, "frmMain", "btnApply", 1)
             If sValue <> "" Then
                 Me.btnApplyAccount.Text = sValue
                 Me.btnApplyMail.Text = sValue
@@ -383,70 +383,70 @@ Partial Public Class frmMain
             End If
 
             'page of camera list
-            sValue = PetchString(sFileContent, "PageOfCameraList", "colIPAddress", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "colIPAddress", 1)
             If sValue <> "" Then
                 Me.lvCamList.Columns.Add(sValue, 115)
             Else
                 Me.lvCamList.Columns.Add("IP Address", 115)
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "colCamerName", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "colCamerName", 1)
             If sValue <> "" Then
                 Me.lvCamList.Columns.Add(sValue, 135)
             Else
                 Me.lvCamList.Columns.Add("Camera name", 135)
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "colMACAddress", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "colMACAddress", 1)
             If sValue <> "" Then
                 Me.lvCamList.Columns.Add(sValue, 115)
             Else
                 Me.lvCamList.Columns.Add("MAC Address", 115)
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "btnDeleteCamera", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "btnDeleteCamera", 1)
             If sValue <> "" Then
                 Me.btnDeleteCamera.Text = sValue
             Else
                 Me.btnDeleteCamera.Text = "Delete Camera"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "btnAddCamera", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "btnAddCamera", 1)
             If sValue <> "" Then
                 Me.btnAddCamera.Text = sValue
             Else
                 Me.btnAddCamera.Text = "Add Camera"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "grpProfile", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "grpProfile", 1)
             If sValue <> "" Then
                 Me.grpProfile.Text = sValue
             Else
                 Me.grpProfile.Text = "Profile"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "btnLoad", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "btnLoad", 1)
             If sValue <> "" Then
                 Me.btnLoad.Text = sValue
             Else
                 Me.btnLoad.Text = "Load"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "btnSaveAs", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "btnSaveAs", 1)
             If sValue <> "" Then
                 Me.btnSaveAs.Text = sValue
             Else
                 Me.btnSaveAs.Text = "Save as"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "btnRefresh", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "btnRefresh", 1)
             If sValue <> "" Then
                 Me.btnRefresh.Text = sValue
             Else
                 Me.btnRefresh.Text = "Refresh"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraList", "btnSave", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraList", "btnSave", 1)
             If sValue <> "" Then
                 Me.btnSave.Text = sValue
             Else
@@ -454,7 +454,7 @@ Partial Public Class frmMain
             End If
 
             'page of camera configuration
-            sValue = PetchString(sFileContent, "PageOfCameraConfiguration", "colIPAddress", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraConfiguration", "colIPAddress", 1)
             ' In this branch Hawking gets 180-wide columns and no Location column. The branch
             ' without a file uses 150 for Hawking.
             If sValue <> "" Then
@@ -471,7 +471,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraConfiguration", "colCamerName", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraConfiguration", "colCamerName", 1)
             If sValue <> "" Then
                 If OEM_MODEL <> HAWKING_OEM_MODEL Then
                     Me.lvCameraConfig.Columns.Add(sValue, 135)
@@ -487,7 +487,7 @@ Partial Public Class frmMain
             End If
 
             If OEM_MODEL <> HAWKING_OEM_MODEL Then
-                sValue = PetchString(sFileContent, "PageOfCameraConfiguration", "colLocation", 1)
+                sValue = FetchString(sFileContent, "PageOfCameraConfiguration", "colLocation", 1)
                 If sValue <> "" Then
                     Me.lvCameraConfig.Columns.Add(sValue, 115)
                 Else
@@ -495,7 +495,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-            sValue = PetchString(sFileContent, "PageOfCameraConfiguration", "btnLinkWebPage", 1)
+            sValue = FetchString(sFileContent, "PageOfCameraConfiguration", "btnLinkWebPage", 1)
             If sValue <> "" Then
                 Me.btnLinkWebPage.Text = sValue
             Else
@@ -503,42 +503,42 @@ Partial Public Class frmMain
             End If
 
             'page of recording configuration
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "grpRecordPath", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "grpRecordPath", 1)
             If sValue <> "" Then
                 Me.grpRecordPath.Text = sValue
             Else
                 Me.grpRecordPath.Text = "Recording File Path"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "grpEachRecordingFileSize", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "grpEachRecordingFileSize", 1)
             If sValue <> "" Then
                 Me.grpEachRecordingFileSize.Text = sValue
             Else
                 Me.grpEachRecordingFileSize.Text = "Each Recording File Size"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "grpReservedHDDSpaceforEachCamera", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "grpReservedHDDSpaceforEachCamera", 1)
             If sValue <> "" Then
                 Me.grpReservedHDDSpaceforEachCamera.Text = sValue
             Else
                 Me.grpReservedHDDSpaceforEachCamera.Text = "Reserved HDD space for each camera"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "grpEnableRecycleRecording", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "grpEnableRecycleRecording", 1)
             If sValue <> "" Then
                 Me.grpEnableRecycleRecording.Text = sValue
             Else
                 Me.grpEnableRecycleRecording.Text = "Enable Recycle Recording"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "btnBrowse", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "btnBrowse", 1)
             If sValue <> "" Then
                 Me.btnRecodPathBrowse.Text = sValue
             Else
                 Me.btnRecodPathBrowse.Text = "Browse"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "lblMB", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "lblMB", 1)
             If sValue <> "" Then
                 Me.lblMB1.Text = sValue
                 Me.lblMB2.Text = sValue
@@ -547,119 +547,119 @@ Partial Public Class frmMain
                 Me.lblMB2.Text = "MB"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "lblHDDFreeSpace", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "lblHDDFreeSpace", 1)
             If sValue <> "" Then
                 Me.lblHDFreeSpace.Text = sValue
             Else
                 Me.lblHDFreeSpace.Text = "HDD free space"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam1", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam1", 1)
             If sValue <> "" Then
                 Me.chkRecycle1.Text = sValue
             Else
                 Me.chkRecycle1.Text = "Cam1"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam2", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam2", 1)
             If sValue <> "" Then
                 Me.chkRecycle2.Text = sValue
             Else
                 Me.chkRecycle2.Text = "Cam2"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam3", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam3", 1)
             If sValue <> "" Then
                 Me.chkRecycle3.Text = sValue
             Else
                 Me.chkRecycle3.Text = "Cam3"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam4", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam4", 1)
             If sValue <> "" Then
                 Me.chkRecycle4.Text = sValue
             Else
                 Me.chkRecycle4.Text = "Cam4"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam5", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam5", 1)
             If sValue <> "" Then
                 Me.chkRecycle5.Text = sValue
             Else
                 Me.chkRecycle5.Text = "Cam5"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam6", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam6", 1)
             If sValue <> "" Then
                 Me.chkRecycle6.Text = sValue
             Else
                 Me.chkRecycle6.Text = "Cam6"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam7", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam7", 1)
             If sValue <> "" Then
                 Me.chkRecycle7.Text = sValue
             Else
                 Me.chkRecycle7.Text = "Cam7"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam8", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam8", 1)
             If sValue <> "" Then
                 Me.chkRecycle8.Text = sValue
             Else
                 Me.chkRecycle8.Text = "Cam8"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam9", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam9", 1)
             If sValue <> "" Then
                 Me.chkRecycle9.Text = sValue
             Else
                 Me.chkRecycle9.Text = "Cam9"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam10", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam10", 1)
             If sValue <> "" Then
                 Me.chkRecycle10.Text = sValue
             Else
                 Me.chkRecycle10.Text = "Cam10"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam11", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam11", 1)
             If sValue <> "" Then
                 Me.chkRecycle11.Text = sValue
             Else
                 Me.chkRecycle11.Text = "Cam11"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam12", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam12", 1)
             If sValue <> "" Then
                 Me.chkRecycle12.Text = sValue
             Else
                 Me.chkRecycle12.Text = "Cam12"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam13", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam13", 1)
             If sValue <> "" Then
                 Me.chkRecycle13.Text = sValue
             Else
                 Me.chkRecycle13.Text = "Cam13"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam14", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam14", 1)
             If sValue <> "" Then
                 Me.chkRecycle14.Text = sValue
             Else
                 Me.chkRecycle14.Text = "Cam14"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam15", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam15", 1)
             If sValue <> "" Then
                 Me.chkRecycle15.Text = sValue
             Else
                 Me.chkRecycle15.Text = "Cam15"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam16", 1)
+            sValue = FetchString(sFileContent, "PageOfRecordingConfiguration", "chkCam16", 1)
             If sValue <> "" Then
                 Me.chkRecycle16.Text = sValue
             Else
@@ -667,7 +667,7 @@ Partial Public Class frmMain
             End If
 
             'page of schedule recording configuration
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabDates", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabDates", 1)
             If sValue <> "" Then
                 ' tabSchedule needs at least two pages. tabDaysSchedule needs seven, ordered Sun
                 ' to Sat. A missing page raises an error that ends the method with 0.
@@ -676,112 +676,112 @@ Partial Public Class frmMain
                 Me.tabSchedule.TabPages(0).Text = "Dates"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabDays", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabDays", 1)
             If sValue <> "" Then
                 Me.tabSchedule.TabPages(1).Text = sValue
             Else
                 Me.tabSchedule.TabPages(1).Text = "Days"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "colNo", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "colNo", 1)
             If sValue <> "" Then
                 Me.lvDatesSchedule.Columns.Add(sValue, 50)
             Else
                 Me.lvDatesSchedule.Columns.Add("No.", 50)
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "colStartTime", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "colStartTime", 1)
             If sValue <> "" Then
                 Me.lvDatesSchedule.Columns.Add(sValue, 150)
             Else
                 Me.lvDatesSchedule.Columns.Add("Start time", 150)
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "colStopTime", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "colStopTime", 1)
             If sValue <> "" Then
                 Me.lvDatesSchedule.Columns.Add(sValue, 150)
             Else
                 Me.lvDatesSchedule.Columns.Add("Stop time", 150)
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnDeleteSchedule", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnDeleteSchedule", 1)
             If sValue <> "" Then
                 Me.BtnDelDatesSchedule.Text = sValue
             Else
                 Me.BtnDelDatesSchedule.Text = "Delete"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnAddSchedule", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnAddSchedule", 1)
             If sValue <> "" Then
                 Me.BtnAddDatesSchedule.Text = sValue
             Else
                 Me.BtnAddDatesSchedule.Text = "Add"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabSun", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabSun", 1)
             If sValue <> "" Then
                 Me.tabDaysSchedule.TabPages(0).Text = sValue
             Else
                 Me.tabDaysSchedule.TabPages(0).Text = "Sun"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabMon", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabMon", 1)
             If sValue <> "" Then
                 Me.tabDaysSchedule.TabPages(1).Text = sValue
             Else
                 Me.tabDaysSchedule.TabPages(1).Text = "Mon"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabTue", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabTue", 1)
             If sValue <> "" Then
                 Me.tabDaysSchedule.TabPages(2).Text = sValue
             Else
                 Me.tabDaysSchedule.TabPages(2).Text = "Tue"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabWed", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabWed", 1)
             If sValue <> "" Then
                 Me.tabDaysSchedule.TabPages(3).Text = sValue
             Else
                 Me.tabDaysSchedule.TabPages(3).Text = "Wed"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabThu", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabThu", 1)
             If sValue <> "" Then
                 Me.tabDaysSchedule.TabPages(4).Text = sValue
             Else
                 Me.tabDaysSchedule.TabPages(4).Text = "Thu"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabFri", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabFri", 1)
             If sValue <> "" Then
                 Me.tabDaysSchedule.TabPages(5).Text = sValue
             Else
                 Me.tabDaysSchedule.TabPages(5).Text = "Fri"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabSat", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "tabSat", 1)
             If sValue <> "" Then
                 Me.tabDaysSchedule.TabPages(6).Text = sValue
             Else
                 Me.tabDaysSchedule.TabPages(6).Text = "Sat"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnFetchTemplate", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnFetchTemplate", 1)
             If sValue <> "" Then
                 Me.btnFetchTemp.Text = sValue
             Else
                 Me.btnFetchTemp.Text = "Fetch Template"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnPasteTemplate", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnPasteTemplate", 1)
             If sValue <> "" Then
                 Me.btnPasteTemp.Text = sValue
             Else
                 Me.btnPasteTemp.Text = "Paste Template"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnClear", 1)
+            sValue = FetchString(sFileContent, "PageOfScheduleRecordingConfiguration", "btnClear", 1)
             If sValue <> "" Then
                 Me.btnClearTemp.Text = sValue
             Else
@@ -789,42 +789,42 @@ Partial Public Class frmMain
             End If
 
             'page of motion configuration
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "grpMotionOptions", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "grpMotionOptions", 1)
             If sValue <> "" Then
                 Me.grpMotionOptions.Text = sValue
             Else
                 Me.grpMotionOptions.Text = "Motion Options"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "grpMotionOptions", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "grpMotionOptions", 1)
             If sValue <> "" Then
                 Me.grpMotionOptions.Text = sValue
             Else
                 Me.grpMotionOptions.Text = "Motion Options"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "chkAlarm", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "chkAlarm", 1)
             If sValue <> "" Then
                 Me.chkAlarm.Text = sValue
             Else
                 Me.chkAlarm.Text = "Alarm"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "chkMotionRecording", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "chkMotionRecording", 1)
             If sValue <> "" Then
                 Me.chkMotionRecording.Text = sValue
             Else
                 Me.chkMotionRecording.Text = "Recording"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "chkSendMail", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "chkSendMail", 1)
             If sValue <> "" Then
                 Me.chkSendMail.Text = sValue
             Else
                 Me.chkSendMail.Text = "Send e-Mail"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "chkTriggerOut", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "chkTriggerOut", 1)
             If sValue <> "" Then
                 Me.chkTriggerOut.Text = sValue
             Else
@@ -836,7 +836,7 @@ Partial Public Class frmMain
             ' holds the combo position. The types are 0 for cboBeep, 2 for cboBeepAny and 1 for
             ' cboMusic, and items are added in that order. With all three keys present, positions
             ' 0, 1 and 2 map to types 0, 2 and 1, so m_iAlarmType2Sele(0)=0, (2)=1 and (1)=2.
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "cboBeep", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "cboBeep", 1)
             If sValue <> "" Then
                 Me.cboAlarmType.Items.Add(sValue)
                 m_iAlarmSele2Type(iNumberAudioCombo) = 0
@@ -852,7 +852,7 @@ Partial Public Class frmMain
             ' cboBeepAny has no English fallback, so this choice appears only when the file has
             ' the key. Without it, Music takes position 1 and m_iAlarmType2Sele(2) is not assigned
             ' here.
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "cboBeepAny", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "cboBeepAny", 1)
             If sValue <> "" Then
                 Me.cboAlarmType.Items.Add(sValue)
                 m_iAlarmSele2Type(iNumberAudioCombo) = 2
@@ -860,7 +860,7 @@ Partial Public Class frmMain
                 iNumberAudioCombo = iNumberAudioCombo + 1
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "cboMusic", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "cboMusic", 1)
             If sValue <> "" Then
                 Me.cboAlarmType.Items.Add(sValue)
                 m_iAlarmSele2Type(iNumberAudioCombo) = 1
@@ -873,14 +873,14 @@ Partial Public Class frmMain
                 iNumberAudioCombo = iNumberAudioCombo + 1
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "btnAlarmBrowse", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "btnAlarmBrowse", 1)
             If sValue <> "" Then
                 Me.btnAlarmBrowse.Text = sValue
             Else
                 Me.btnAlarmBrowse.Text = "Browse"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfMotionConfiguration", "lblMotionAttention", 1)
+            sValue = FetchString(sFileContent, "PageOfMotionConfiguration", "lblMotionAttention", 1)
             If sValue <> "" Then
                 Me.lblMotionAttention.Text = sValue
             Else
@@ -888,42 +888,42 @@ Partial Public Class frmMain
             End If
 
             'page of email configuration
-            sValue = PetchString(sFileContent, "PageOfEMailConfiguration", "lblMailServer", 1)
+            sValue = FetchString(sFileContent, "PageOfEMailConfiguration", "lblMailServer", 1)
             If sValue <> "" Then
                 Me.lblMailServer.Text = sValue
             Else
                 Me.lblMailServer.Text = "Mail Server:"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfEMailConfiguration", "lblMailFrom", 1)
+            sValue = FetchString(sFileContent, "PageOfEMailConfiguration", "lblMailFrom", 1)
             If sValue <> "" Then
                 Me.lblMailFrom.Text = sValue
             Else
                 Me.lblMailFrom.Text = "Mail From:"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfEMailConfiguration", "lblMailTo", 1)
+            sValue = FetchString(sFileContent, "PageOfEMailConfiguration", "lblMailTo", 1)
             If sValue <> "" Then
                 Me.lblMailTo.Text = sValue
             Else
                 Me.lblMailTo.Text = "Mail To:"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfEMailConfiguration", "lblUserName", 1)
+            sValue = FetchString(sFileContent, "PageOfEMailConfiguration", "lblUserName", 1)
             If sValue <> "" Then
                 Me.lblUserName.Text = sValue
             Else
                 Me.lblUserName.Text = "User Name:"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfEMailConfiguration", "lblPassword", 1)
+            sValue = FetchString(sFileContent, "PageOfEMailConfiguration", "lblPassword", 1)
             If sValue <> "" Then
                 Me.lblPassword.Text = sValue
             Else
                 Me.lblPassword.Text = "Password:"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfEMailConfiguration", "lblSubject", 1)
+            sValue = FetchString(sFileContent, "PageOfEMailConfiguration", "lblSubject", 1)
             If sValue <> "" Then
                 Me.lblSubject.Text = sValue
             Else
@@ -931,28 +931,28 @@ Partial Public Class frmMain
             End If
 
             'page of account
-            sValue = PetchString(sFileContent, "PageOfAccount", "grpAdministrator", 1)
+            sValue = FetchString(sFileContent, "PageOfAccount", "grpAdministrator", 1)
             If sValue <> "" Then
                 Me.grpAdmin.Text = sValue
             Else
                 Me.grpAdmin.Text = "Administrator"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfAccount", "lblAdminID", 1)
+            sValue = FetchString(sFileContent, "PageOfAccount", "lblAdminID", 1)
             If sValue <> "" Then
                 Me.lblAdminID.Text = sValue
             Else
                 Me.lblAdminID.Text = "ID:"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfAccount", "lblAdminPWD", 1)
+            sValue = FetchString(sFileContent, "PageOfAccount", "lblAdminPWD", 1)
             If sValue <> "" Then
                 Me.lblAdminPWD.Text = sValue
             Else
                 Me.lblAdminPWD.Text = "Password:"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfAccount", "lblAccount", 1)
+            sValue = FetchString(sFileContent, "PageOfAccount", "lblAccount", 1)
             If sValue <> "" Then
                 Me.lblAccount.Text = sValue
             Else
@@ -961,14 +961,14 @@ Partial Public Class frmMain
             End If
 
             'page of other
-            sValue = PetchString(sFileContent, "PageOfOther", "grpScanDelay", 1)
+            sValue = FetchString(sFileContent, "PageOfOther", "grpScanDelay", 1)
             If sValue <> "" Then
                 Me.grpScanDelay.Text = sValue
             Else
                 Me.grpScanDelay.Text = "Time interval of scan"
             End If
 
-            sValue = PetchString(sFileContent, "PageOfOther", "lblScanSeconds", 1)
+            sValue = FetchString(sFileContent, "PageOfOther", "lblScanSeconds", 1)
             If sValue <> "" Then
                 Me.lblScanSeconds.Text = sValue
             Else
@@ -976,14 +976,14 @@ Partial Public Class frmMain
             End If
 
             'page of about
-            sValue = PetchString(sFileContent, "PageOfAbout", "lblDescription", 1)
+            sValue = FetchString(sFileContent, "PageOfAbout", "lblDescription", 1)
             If sValue <> "" Then
                 Me.lblDescription.Text = sValue
             Else
                 Me.lblDescription.Text = "This application is designed to remotely manage the Camera Server."
             End If
 
-            sValue = PetchString(sFileContent, "PageOfAbout", "lblDisclaimer", 1)
+            sValue = FetchString(sFileContent, "PageOfAbout", "lblDisclaimer", 1)
             If sValue <> "" Then
                 Me.RichTextBox2.Text = sValue
             Else
@@ -995,7 +995,7 @@ Partial Public Class frmMain
                 ' The keys run from Message0 to Message27, 28 in all. m_sMessage must reach index
                 ' 27, or the assignment fails into ErrHandler. Each missing key shows its own
                 ' modal box, so a file with no Message entries shows 28 boxes in a row.
-                sValue = PetchString(sFileContent, "Message", "Message" + Trim(i.ToString), 1)
+                sValue = FetchString(sFileContent, "Message", "Message" + Trim(i.ToString), 1)
                 If sValue <> "" Then
                     m_sMessage(i) = sValue
                 Else

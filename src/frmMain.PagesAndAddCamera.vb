@@ -420,7 +420,7 @@ Partial Public Class frmMain
         Dim j As Integer
         Dim m_String As String
         Dim m_SplitString As String
-        Dim Month As Integer
+        Dim iSlot As Integer
         Dim m_sTriggerOutInterval As Integer
 
         i = 0
@@ -474,8 +474,8 @@ Partial Public Class frmMain
                 ' m_bDaysSch holds 48 entries per day and 7 days per camera, so slot i starts at
                 ' i*336. All seven days are cleared. For example, camera 2 clears indexes 672 to
                 ' 1007.
-                For Month = 0 To MAX_NUMBER_OF_DAYS * 7 - 1
-                    m_bDaysSch(i * MAX_NUMBER_OF_DAYS * 7 + Month) = False
+                For iSlot = 0 To MAX_NUMBER_OF_DAYS * 7 - 1
+                    m_bDaysSch(i * MAX_NUMBER_OF_DAYS * 7 + iSlot) = False
                 Next
                 ' TriggerOutInterval is stored as a zero-based choice and the period in seconds is
                 ' that value plus one. The default 19 gives (19+1)*1000 = 20000 ms, which matches

@@ -25,7 +25,7 @@ Partial Public Class frmMain
         Dim ErrorNumber As Integer
         Dim buff As String = ""
         Dim temp As String
-        Dim mycount As String = ""
+        Dim sValue As String = ""
         Dim i, m, j As Integer
 
         temp = ""
@@ -36,12 +36,12 @@ Partial Public Class frmMain
         If My.Computer.FileSystem.FileExists(SysInfo.Profile) = True Then
             buff = My.Computer.FileSystem.ReadAllText(SysInfo.Profile)
             '==Header==
-            mycount = PetchString(buff, "General", "ID", 1)
+            sValue = FetchString(buff, "General", "ID", 1)
             ' The ID has to read "Camera Setting". Any other value is shown to the user and
             ' nothing else is loaded.
-            If mycount <> "" Then
-                If Trim(mycount) <> "Camera Setting" Then
-                    MsgBox(Trim(mycount))
+            If sValue <> "" Then
+                If Trim(sValue) <> "Camera Setting" Then
+                    MsgBox(Trim(sValue))
                     ErrorNumber = 2
                     Return ErrorNumber
                 End If
@@ -49,10 +49,10 @@ Partial Public Class frmMain
                 Return j
             End If
             '=================
-            mycount = PetchString(buff, "General", "TotalCamera", 0)
-            If mycount <> "" Then
+            sValue = FetchString(buff, "General", "TotalCamera", 0)
+            If sValue <> "" Then
                 ' Val returns 0 for non-numeric text, so a bad count skips the camera loop.
-                SysInfo.CamCount = Val(Trim(mycount))
+                SysInfo.CamCount = Val(Trim(sValue))
             Else
                 SysInfo.CamCount = 0
             End If
@@ -62,95 +62,95 @@ Partial Public Class frmMain
                 ' section has any keys.
                 CamInfo(i).IsassIGn = True
                 '==Basic Information on Camera======
-                mycount = PetchString(buff, temp, "RemoteHost", 1)
-                If mycount <> "" Then
-                    CamInfo(i).RemoteHost = Trim(mycount)
+                sValue = FetchString(buff, temp, "RemoteHost", 1)
+                If sValue <> "" Then
+                    CamInfo(i).RemoteHost = Trim(sValue)
                 Else
                     CamInfo(i).RemoteHost = "192.168.0.30"
                 End If
 
-                mycount = PetchString(buff, temp, "RemotePort", 0)
-                If mycount <> "" Then
-                    CamInfo(i).Port = Val(Trim(mycount))
+                sValue = FetchString(buff, temp, "RemotePort", 0)
+                If sValue <> "" Then
+                    CamInfo(i).Port = Val(Trim(sValue))
                 Else
                     CamInfo(i).Port = 80
                 End If
 
-                mycount = PetchString(buff, temp, "s1", 1)
-                If mycount <> "" Then
-                    CamInfo(i).UserName = Trim(mycount)
+                sValue = FetchString(buff, temp, "s1", 1)
+                If sValue <> "" Then
+                    CamInfo(i).UserName = Trim(sValue)
                 Else
                     CamInfo(i).UserName = "admin"
                 End If
 
-                mycount = PetchString(buff, temp, "s2", 1)
-                If mycount <> "" Then
-                    CamInfo(i).Password = Trim(mycount)
+                sValue = FetchString(buff, temp, "s2", 1)
+                If sValue <> "" Then
+                    CamInfo(i).Password = Trim(sValue)
                 Else
                     CamInfo(i).Password = ""
                 End If
 
-                mycount = PetchString(buff, temp, "Name", 1)
-                If mycount <> "" Then
-                    CamInfo(i).Name = Trim(mycount)
+                sValue = FetchString(buff, temp, "Name", 1)
+                If sValue <> "" Then
+                    CamInfo(i).Name = Trim(sValue)
                 Else
                     CamInfo(i).Name = ""
                 End If
 
-                mycount = PetchString(buff, temp, "Location", 1)
-                If mycount <> "" Then
-                    CamInfo(i).Location = Trim(mycount)
+                sValue = FetchString(buff, temp, "Location", 1)
+                If sValue <> "" Then
+                    CamInfo(i).Location = Trim(sValue)
                 Else
                     CamInfo(i).Location = ""
                 End If
 
-                mycount = PetchString(buff, temp, "MacAddress", 1)
-                If mycount <> "" Then
-                    CamInfo(i).MacAddress = Trim(mycount)
+                sValue = FetchString(buff, temp, "MacAddress", 1)
+                If sValue <> "" Then
+                    CamInfo(i).MacAddress = Trim(sValue)
                 Else
                     CamInfo(i).MacAddress = ""
                 End If
 
                 '==============================================
                 '==Alarm==
-                mycount = PetchString(buff, temp, "Alarm", 2)
-                If mycount <> "" Then
+                sValue = FetchString(buff, temp, "Alarm", 2)
+                If sValue <> "" Then
                     ' Option Strict is off, so this string converts to Boolean on assignment. Text
                     ' other than a Boolean literal raises an error, which ends the load with 0.
-                    CamInfo(i).Alarm = Trim(mycount)
+                    CamInfo(i).Alarm = Trim(sValue)
                 Else
                     CamInfo(i).Alarm = False
                 End If
-                mycount = PetchString(buff, temp, "AlarmType", 0)
-                If mycount <> "" Then
-                    CamInfo(i).AlarmType = Val(Trim(mycount))
+                sValue = FetchString(buff, temp, "AlarmType", 0)
+                If sValue <> "" Then
+                    CamInfo(i).AlarmType = Val(Trim(sValue))
                 Else
                     CamInfo(i).AlarmType = 0
                 End If
-                mycount = PetchString(buff, temp, "MusicFile", 1)
-                If mycount <> "" Then
-                    CamInfo(i).MusicFile = Trim(mycount)
+                sValue = FetchString(buff, temp, "MusicFile", 1)
+                If sValue <> "" Then
+                    CamInfo(i).MusicFile = Trim(sValue)
                 Else
                     CamInfo(i).MusicFile = ""
                 End If
-                mycount = PetchString(buff, temp, "SendMail", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SendMail = Trim(mycount)
+                sValue = FetchString(buff, temp, "SendMail", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SendMail = Trim(sValue)
                 Else
                     CamInfo(i).SendMail = False
                 End If
 
-                mycount = PetchString(buff, temp, "TriggerOut", 2)
-                If mycount <> "" Then
-                    CamInfo(i).TriggerOut = Trim(mycount)
+                sValue = FetchString(buff, temp, "TriggerOut", 2)
+                If sValue <> "" Then
+                    CamInfo(i).TriggerOut = Trim(sValue)
                 Else
                     CamInfo(i).TriggerOut = False
                 End If
-                mycount = PetchString(buff, temp, "TriggerOutInterval", 0)
-                If mycount <> "" Then
+                sValue = FetchString(buff, temp, "TriggerOutInterval", 0)
+                If sValue <> "" Then
                     ' The string converts implicitly here too, so a non-numeric value ends the
                     ' load through the error handler.
-                    CamInfo(i).TriggerOutInterval = Trim(mycount)
+                    CamInfo(i).TriggerOutInterval = Trim(sValue)
                 Else
                     CamInfo(i).TriggerOutInterval = 19
                 End If
@@ -197,96 +197,96 @@ Partial Public Class frmMain
 
                 '==============================
                 '==Recording==================
-                mycount = PetchString(buff, temp, "MotionRecording", 2)
-                If mycount <> "" Then
-                    CamInfo(i).MotionRecording = Trim(mycount)
+                sValue = FetchString(buff, temp, "MotionRecording", 2)
+                If sValue <> "" Then
+                    CamInfo(i).MotionRecording = Trim(sValue)
                 Else
                     CamInfo(i).MotionRecording = False
                 End If
-                mycount = PetchString(buff, temp, "MotionTriggerOut", 2)
-                If mycount <> "" Then
-                    CamInfo(i).MotionTriggerOut = Trim(mycount)
+                sValue = FetchString(buff, temp, "MotionTriggerOut", 2)
+                If sValue <> "" Then
+                    CamInfo(i).MotionTriggerOut = Trim(sValue)
                 Else
                     CamInfo(i).MotionTriggerOut = False
                 End If
-                mycount = PetchString(buff, temp, "EnableRecycle", 2)
-                If mycount <> "" Then
-                    CamInfo(i).EnableRecycle = Trim(mycount)
+                sValue = FetchString(buff, temp, "EnableRecycle", 2)
+                If sValue <> "" Then
+                    CamInfo(i).EnableRecycle = Trim(sValue)
                 Else
                     CamInfo(i).EnableRecycle = False
                 End If
                 '==============================
-                mycount = PetchString(buff, temp, "SupportMPEG4", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportMPEG4 = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportMPEG4", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportMPEG4 = Trim(sValue)
                 Else
                     CamInfo(i).SupportMPEG4 = False
                 End If
 
-                mycount = PetchString(buff, temp, "SupportMJPEG", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportMJPEG = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportMJPEG", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportMJPEG = Trim(sValue)
                 Else
                     CamInfo(i).SupportMJPEG = False
                 End If
 
-                mycount = PetchString(buff, temp, "SupportListen", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportListen = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportListen", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportListen = Trim(sValue)
                 Else
                     CamInfo(i).SupportListen = False
                 End If
 
-                mycount = PetchString(buff, temp, "SupportTalk", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportTalk = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportTalk", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportTalk = Trim(sValue)
                 Else
                     CamInfo(i).SupportTalk = False
                 End If
 
-                mycount = PetchString(buff, temp, "SupportPT", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportPT = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportPT", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportPT = Trim(sValue)
                 Else
                     CamInfo(i).SupportPT = False
                 End If
 
                 ' This key must be read after SupportPT because a true RS485 flag overrides the
                 ' SupportPT value read above.
-                mycount = PetchString(buff, temp, "SupportRS485", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportRS485 = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportRS485", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportRS485 = Trim(sValue)
                     If CamInfo(i).SupportRS485 Then
                         CamInfo(i).SupportPT = False
                     End If
                 Else
                     CamInfo(i).SupportRS485 = False
                 End If
-                mycount = PetchString(buff, temp, "SupportMotion", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportMotion = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportMotion", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportMotion = Trim(sValue)
                 Else
                     CamInfo(i).SupportMotion = False
                 End If
 
-                mycount = PetchString(buff, temp, "SupportTriggerOut", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportTriggerOut = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportTriggerOut", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportTriggerOut = Trim(sValue)
                 Else
                     CamInfo(i).SupportTriggerOut = False
                 End If
-                mycount = PetchString(buff, temp, "SupportTriggerIn", 2)
-                If mycount <> "" Then
-                    CamInfo(i).SupportTriggerIn = Trim(mycount)
+                sValue = FetchString(buff, temp, "SupportTriggerIn", 2)
+                If sValue <> "" Then
+                    CamInfo(i).SupportTriggerIn = Trim(sValue)
                 Else
                     CamInfo(i).SupportTriggerIn = False
                 End If
-                mycount = PetchString(buff, temp, "Audio", 2)
-                If mycount <> "" Then
+                sValue = FetchString(buff, temp, "Audio", 2)
+                If sValue <> "" Then
                     ' The audio device is checked only on Cam(0), and that result applies to every
                     ' camera. Without it the stored flag is ignored and audio stays off.
                     If Cam(0).AudioDevice = True Then
-                        CamInfo(i).Audio = Trim(mycount)
+                        CamInfo(i).Audio = Trim(sValue)
                     Else
                         CamInfo(i).Audio = False
                     End If
@@ -296,26 +296,26 @@ Partial Public Class frmMain
                     CamInfo(i).Audio = False
                     Cam(i).Audio = False
                 End If
-                mycount = PetchString(buff, temp, "TotalDatesSch", 0)
-                If mycount <> "" Then
-                    m_iTotalDatesSch(i) = Val(Trim(mycount))
+                sValue = FetchString(buff, temp, "TotalDatesSch", 0)
+                If sValue <> "" Then
+                    m_iTotalDatesSch(i) = Val(Trim(sValue))
                 Else
                     m_iTotalDatesSch(i) = 0
                 End If
                 ' Each camera owns five date-schedule slots starting at 5 * i, so camera 2's first
                 ' slot is index 10. A count above 5 writes into the next camera's slots.
                 For m = 0 To m_iTotalDatesSch(i) - 1
-                    mycount = PetchString(buff, temp, "DatesSchStart" + Trim(m.ToString), 1)
-                    If mycount <> "" Then
-                        m_dStartDate(m + MAX_NUMBER_OF_DATES * i) = Trim(mycount)
+                    sValue = FetchString(buff, temp, "DatesSchStart" + Trim(m.ToString), 1)
+                    If sValue <> "" Then
+                        m_dStartDate(m + MAX_NUMBER_OF_DATES * i) = Trim(sValue)
                     Else
                         ' A missing start or stop date becomes the current time, which gives an
                         ' empty range.
                         m_dStartDate(m + MAX_NUMBER_OF_DATES * i) = Now
                     End If
-                    mycount = PetchString(buff, temp, "DatesSchStop" + Trim(m.ToString), 1)
-                    If mycount <> "" Then
-                        m_dStopDate(m + MAX_NUMBER_OF_DATES * i) = Trim(mycount)
+                    sValue = FetchString(buff, temp, "DatesSchStop" + Trim(m.ToString), 1)
+                    If sValue <> "" Then
+                        m_dStopDate(m + MAX_NUMBER_OF_DATES * i) = Trim(sValue)
                     Else
                         m_dStopDate(m + MAX_NUMBER_OF_DATES * i) = Now
                     End If
@@ -323,9 +323,9 @@ Partial Public Class frmMain
                 ' 336 flags per camera, which is 48 per day times 7 days. Camera i starts at 336 *
                 ' i, so camera 1 uses 336 to 671.
                 For m = 0 To 335
-                    mycount = PetchString(buff, temp, "DaysEnable" + Trim(m.ToString), 2)
-                    If mycount <> "" Then
-                        m_bDaysSch(m + MAX_NUMBER_OF_DAYS * i * 7) = Trim(mycount)
+                    sValue = FetchString(buff, temp, "DaysEnable" + Trim(m.ToString), 2)
+                    If sValue <> "" Then
+                        m_bDaysSch(m + MAX_NUMBER_OF_DAYS * i * 7) = Trim(sValue)
                     Else
                         m_bDaysSch(m + MAX_NUMBER_OF_DAYS * i * 7) = False
                     End If

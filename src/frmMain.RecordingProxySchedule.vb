@@ -181,9 +181,9 @@ Partial Public Class frmMain
             ' one. The deselect arms tmrList, and the select disarms it, so the timer stays on
             ' only if nothing ends up selected.
             If e.IsSelected Then
-                If bPoint Then
+                If m_bListTimerOn Then
                     tmrList.Enabled = False
-                    bPoint = False
+                    m_bListTimerOn = False
                 End If
                 StopMusicFile(0)
                 ' In scan mode the list selection does not change the active camera.
@@ -195,7 +195,7 @@ Partial Public Class frmMain
                 End If
             Else
                 If Not m_bCameraReset Then
-                    bPoint = True
+                    m_bListTimerOn = True
                     tmrList.Enabled = True
                 End If
             End If

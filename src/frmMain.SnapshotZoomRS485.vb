@@ -18,22 +18,22 @@ Partial Public Class frmMain
         And CamInfo(SysInfo.ActiveCam).IsAssign Then
             Dim i As Integer
             Dim SnapshotFilePath As String
-            Dim ImagoTempChar As String
-            Dim ImagoPath As String
+            Dim ImageTempChar As String
+            Dim ImagePath As String
             ' RecordPath must not be empty, because Substring(Length - 1) throws on an empty
             ' string.
-            ImagoTempChar = SysInfo.RecordPath.Substring(SysInfo.RecordPath.Length - 1)
-            If ImagoTempChar <> "\" Then
-                ImagoTempChar = SysInfo.RecordPath & "\"
+            ImageTempChar = SysInfo.RecordPath.Substring(SysInfo.RecordPath.Length - 1)
+            If ImageTempChar <> "\" Then
+                ImageTempChar = SysInfo.RecordPath & "\"
             Else
-                ImagoTempChar = SysInfo.RecordPath
+                ImageTempChar = SysInfo.RecordPath
             End If
 
             ' This drops the trailing separator that was just ensured, so "D:\Rec" and "D:\Rec\"
             ' both give "D:\Rec".
-            ImagoPath = Mid(ImagoTempChar, 1, ImagoTempChar.Length - 1)
-            If My.Computer.FileSystem.DirectoryExists(ImagoPath) Then
-                My.Computer.FileSystem.CreateDirectory(ImagoPath)
+            ImagePath = Mid(ImageTempChar, 1, ImageTempChar.Length - 1)
+            If My.Computer.FileSystem.DirectoryExists(ImagePath) Then
+                My.Computer.FileSystem.CreateDirectory(ImagePath)
             End If
 
             ' This always walks slots 0 to 15 whatever CamCount says, so Cam and CamInfo need at
@@ -42,8 +42,8 @@ Partial Public Class frmMain
                 If CamInfo(i).IsAssign Then
 
                     ' Each camera gets its own folder named
-                    ' "<RemoteHost>_<RemotePort>\SnapshotFile" under ImagoPath.
-                    SnapshotFilePath = ImagoPath & "\" & Cam(i).RemoteHost & "_" & Cam(i).RemotePort.ToString _
+                    ' "<RemoteHost>_<RemotePort>\SnapshotFile" under ImagePath.
+                    SnapshotFilePath = ImagePath & "\" & Cam(i).RemoteHost & "_" & Cam(i).RemotePort.ToString _
                     & "\SnapshotFile"
                     If Not My.Computer.FileSystem.DirectoryExists(SnapshotFilePath) Then
                         My.Computer.FileSystem.CreateDirectory(SnapshotFilePath)

@@ -36,7 +36,7 @@ Partial Public Class frmMain
         End If
         ' ID
         '-----------------------------------------------------------------------
-        sBuf = modFunction.PetchString(gIni, "General", "ID", 1)
+        sBuf = modFunction.FetchString(gIni, "General", "ID", 1)
         If sBuf <> "" Then
             If Trim(sBuf) <> "Camera Setting" Then
                 Return 2
@@ -46,7 +46,7 @@ Partial Public Class frmMain
         End If
         ' Camera count
         '-----------------------------------------------------------------------
-        sBuf = modFunction.PetchString(gIni, "General", "TotalCamera", 0)
+        sBuf = modFunction.FetchString(gIni, "General", "TotalCamera", 0)
         If sBuf <> "" Then
             ' Val reads leading digits and gives 0 for text that is not numeric, so a bad count
             ' loads no cameras. For example, "4x" gives 4.
@@ -60,7 +60,7 @@ Partial Public Class frmMain
             sSection = "Camera" & Trim(Str(i))
             CamInfo(i).IsAssign = True
             'RemoteHost
-            sBuf = modFunction.PetchString(gIni, sSection, "RemoteHost", 1)
+            sBuf = modFunction.FetchString(gIni, sSection, "RemoteHost", 1)
             If sBuf <> "" Then
 
                 CamInfo(i).RemoteHost = Trim(sBuf)
@@ -68,49 +68,49 @@ Partial Public Class frmMain
                 CamInfo(i).RemoteHost = "192.168.0.30"
             End If
             'Port
-            sBuf = modFunction.PetchString(gIni, sSection, "RemotePort", 0)
+            sBuf = modFunction.FetchString(gIni, sSection, "RemotePort", 0)
             If sBuf <> "" Then
                 CamInfo(i).Port = Val(Trim(sBuf))
             Else
                 CamInfo(i).Port = 80
             End If
             'Username
-            sBuf = modFunction.PetchString(gIni, sSection, "s1", 1)
+            sBuf = modFunction.FetchString(gIni, sSection, "s1", 1)
             If sBuf <> "" Then
                 CamInfo(i).UserName = Trim(sBuf)
             Else
                 CamInfo(i).UserName = "admin"
             End If
             'Password
-            sBuf = modFunction.PetchString(gIni, sSection, "s2", 1)
+            sBuf = modFunction.FetchString(gIni, sSection, "s2", 1)
             If sBuf <> "" Then
                 CamInfo(i).Password = Trim(sBuf)
             Else
                 CamInfo(i).Password = "admin"
             End If
             'Name
-            sBuf = modFunction.PetchString(gIni, sSection, "Name", 1)
+            sBuf = modFunction.FetchString(gIni, sSection, "Name", 1)
             If sBuf <> "" Then
                 CamInfo(i).Name = Trim(sBuf)
             Else
                 CamInfo(i).Name = ""
             End If
             'Location
-            sBuf = modFunction.PetchString(gIni, sSection, "Location", 1)
+            sBuf = modFunction.FetchString(gIni, sSection, "Location", 1)
             If sBuf <> "" Then
                 CamInfo(i).Location = Trim(sBuf)
             Else
                 CamInfo(i).Location = ""
             End If
             'MAC Address
-            sBuf = modFunction.PetchString(gIni, sSection, "MacAddress", 1)
+            sBuf = modFunction.FetchString(gIni, sSection, "MacAddress", 1)
             If sBuf <> "" Then
                 CamInfo(i).MacAddress = Trim(sBuf)
             Else
                 CamInfo(i).MacAddress = ""
             End If
             'Enable Audible Alarm
-            sBuf = modFunction.PetchString(gIni, sSection, "Alarm", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "Alarm", 2)
             If sBuf <> "" Then
                 ' Text is converted to Boolean here; "True" and "False" convert, but any other
                 ' text raises an error and ends the load through ErrorHandler.
@@ -119,98 +119,98 @@ Partial Public Class frmMain
                 CamInfo(i).Alarm = False
             End If
             'AlarmType
-            sBuf = modFunction.PetchString(gIni, sSection, "AlarmType", 0)
+            sBuf = modFunction.FetchString(gIni, sSection, "AlarmType", 0)
             If sBuf <> "" Then
                 CamInfo(i).AlarmType = Val(Trim(sBuf))
             Else
                 CamInfo(i).AlarmType = 0
             End If
             'MusicFile
-            sBuf = modFunction.PetchString(gIni, sSection, "MusicFile", 1)
+            sBuf = modFunction.FetchString(gIni, sSection, "MusicFile", 1)
             If sBuf <> "" Then
                 CamInfo(i).MusicFile = Trim(sBuf)
             Else
                 CamInfo(i).MusicFile = ""
             End If
             'SendMail
-            sBuf = modFunction.PetchString(gIni, sSection, "SendMail", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SendMail", 2)
             If sBuf <> "" Then
                 CamInfo(i).SendMail = Trim(sBuf)
             Else
                 CamInfo(i).SendMail = False
             End If
             'Trigger Output
-            sBuf = modFunction.PetchString(gIni, sSection, "TriggerOut", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "TriggerOut", 2)
             If sBuf <> "" Then
                 CamInfo(i).TriggerOut = Trim(sBuf)
             Else
                 CamInfo(i).TriggerOut = False
             End If
             'MotionRecording
-            sBuf = modFunction.PetchString(gIni, sSection, "MotionRecording", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "MotionRecording", 2)
             If sBuf <> "" Then
                 CamInfo(i).MotionRecording = Trim(sBuf)
             Else
                 CamInfo(i).MotionRecording = False
             End If
             'EnableRecycle
-            sBuf = modFunction.PetchString(gIni, sSection, "EnableRecycle", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "EnableRecycle", 2)
             If sBuf <> "" Then
                 CamInfo(i).EnableRecycle = Trim(sBuf)
             Else
                 CamInfo(i).EnableRecycle = False
             End If
             'SupportMPEG4
-            sBuf = modFunction.PetchString(gIni, sSection, "SupportMPEG4", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SupportMPEG4", 2)
             If sBuf <> "" Then
                 CamInfo(i).SupportMPEG4 = Trim(sBuf)
             Else
                 CamInfo(i).SupportMPEG4 = False
             End If
             'SupportMJPEG
-            sBuf = modFunction.PetchString(gIni, sSection, "SupportMJPEG", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SupportMJPEG", 2)
             If sBuf <> "" Then
                 CamInfo(i).SupportMJPEG = Trim(sBuf)
             Else
                 CamInfo(i).SupportMJPEG = False
             End If
             'SupportListen
-            sBuf = modFunction.PetchString(gIni, sSection, "SupportListen", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SupportListen", 2)
             If sBuf <> "" Then
                 CamInfo(i).SupportListen = Trim(sBuf)
             Else
                 CamInfo(i).SupportListen = False
             End If
             'SupportTalk
-            sBuf = modFunction.PetchString(gIni, sSection, "SupportTalk", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SupportTalk", 2)
             If sBuf <> "" Then
                 CamInfo(i).SupportTalk = Trim(sBuf)
             Else
                 CamInfo(i).SupportTalk = False
             End If
             'SupportPT
-            sBuf = modFunction.PetchString(gIni, sSection, "SupportPT", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SupportPT", 2)
             If sBuf <> "" Then
                 CamInfo(i).SupportPT = Trim(sBuf)
             Else
                 CamInfo(i).SupportPT = False
             End If
             'SupportRS485
-            sBuf = modFunction.PetchString(gIni, sSection, "SupportRS485", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SupportRS485", 2)
             If sBuf <> "" Then
                 CamInfo(i).SupportRS485 = Trim(sBuf)
             Else
                 CamInfo(i).SupportRS485 = False
             End If
             'SupportMotion
-            sBuf = modFunction.PetchString(gIni, sSection, "SupportMotion", 2)
+            sBuf = modFunction.FetchString(gIni, sSection, "SupportMotion", 2)
             If sBuf <> "" Then
                 CamInfo(i).SupportMotion = Trim(sBuf)
             Else
                 CamInfo(i).SupportMotion = False
             End If
             'Total Date Schedule
-            sBuf = modFunction.PetchString(gIni, sSection, "TotalDatesSch", 0)
+            sBuf = modFunction.FetchString(gIni, sSection, "TotalDatesSch", 0)
             If sBuf <> "" Then
                 m_iTotalDatesSch(i) = Val(Trim(sBuf))
             Else
@@ -220,7 +220,7 @@ Partial Public Class frmMain
             ' 13. A TotalDatesSch above 5 lands in the next camera's slots.
             For j = 0 To m_iTotalDatesSch(i) - 1
                 'DatesScheduleStart
-                sBuf = modFunction.PetchString(gIni, sSection, "DatesSchStart" & Trim(j.ToString), 1)
+                sBuf = modFunction.FetchString(gIni, sSection, "DatesSchStart" & Trim(j.ToString), 1)
                 If sBuf <> "" Then
                     m_dStartDate(j + (MAX_NUMBER_OF_DATES * i)) = Trim(sBuf)
                 Else
@@ -228,7 +228,7 @@ Partial Public Class frmMain
                     m_dStartDate(j + (MAX_NUMBER_OF_DATES * i)) = Now
                 End If
                 'DatesScheduleStop
-                sBuf = modFunction.PetchString(gIni, sSection, "DatesSchStop" & Trim(j.ToString), 1)
+                sBuf = modFunction.FetchString(gIni, sSection, "DatesSchStop" & Trim(j.ToString), 1)
                 If sBuf <> "" Then
                     m_dStopDate(j + (MAX_NUMBER_OF_DATES * i)) = Trim(sBuf)
                 Else
@@ -239,7 +239,7 @@ Partial Public Class frmMain
             ' index 336.
             For j = 0 To MAX_NUMBER_OF_DAYS * 7 - 1
                 ' days enable
-                sBuf = modFunction.PetchString(gIni, sSection, "DaysEnable" & Trim(j.ToString), 2)
+                sBuf = modFunction.FetchString(gIni, sSection, "DaysEnable" & Trim(j.ToString), 2)
                 If sBuf <> "" Then
                     m_bDaysSch(j + ((MAX_NUMBER_OF_DAYS * i) * 7)) = Trim(sBuf)
                 Else

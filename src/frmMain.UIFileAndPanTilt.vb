@@ -51,7 +51,7 @@ Partial Public Class frmMain
                 End Select
                 ' Settings in ui.ulv are looked up by the control's Name, so renaming a panel or
                 ' button in the designer detaches it from its settings.
-                sTemp = PetchString(value, pnlTarget.Name, "ColorKey", 0)
+                sTemp = FetchString(value, pnlTarget.Name, "ColorKey", 0)
                 If sTemp <> "" Then
                     ' Val reads only the leading number and CInt rounds it. A value outside the
                     ' Integer range raises an error that jumps to ErrorHandle, leaving every later
@@ -62,22 +62,22 @@ Partial Public Class frmMain
                     ' pixels become transparent.
                     MaskColor = 0
                 End If
-                sTemp = PetchString(value, pnlTarget.Name, "Left", 0)
+                sTemp = FetchString(value, pnlTarget.Name, "Left", 0)
                 If sTemp <> "" Then
                     ' For panels a missing Left, Top, Width or Height keeps the designer value;
                     ' the buttons below fall back to 0 or 1 instead.
                     pnlTarget.Left = CInt(Val(Trim(sTemp.ToString)))
                 End If
-                sTemp = PetchString(value, pnlTarget.Name, "Top", 0)
+                sTemp = FetchString(value, pnlTarget.Name, "Top", 0)
                 If sTemp <> "" Then
                     pnlTarget.Top = CInt(Val(Trim(sTemp.ToString)))
                 End If
 
-                sTemp = PetchString(value, pnlTarget.Name, "Width", 0)
+                sTemp = FetchString(value, pnlTarget.Name, "Width", 0)
                 If sTemp <> "" Then
                     pnlTarget.Width = CInt(Val(Trim(sTemp.ToString)))
                 End If
-                sTemp = PetchString(value, pnlTarget.Name, "Height", 0)
+                sTemp = FetchString(value, pnlTarget.Name, "Height", 0)
                 If sTemp <> "" Then
                     pnlTarget.Height = CInt(Val(Trim(sTemp.ToString)))
                 End If
@@ -175,7 +175,7 @@ Partial Public Class frmMain
                     Case 28
                         picUnable = cmdZOOM
                 End Select
-                sTemp = PetchString(value, picUnable.Name, "ColorKey", 0)
+                sTemp = FetchString(value, picUnable.Name, "ColorKey", 0)
                 If sTemp <> "" Then
                     MaskColor = CInt(Val(Trim(sTemp.ToString)))
                 Else
@@ -185,25 +185,25 @@ Partial Public Class frmMain
                 ' button's key goes to. m_iColorKey must hold at least 29 entries.
                 m_iColorKey(i) = MaskColor
 
-                sTemp = PetchString(value, picUnable.Name, "Left", 0)
+                sTemp = FetchString(value, picUnable.Name, "Left", 0)
                 If sTemp <> "" Then
                     picUnable.Left = CInt(Val(Trim(sTemp.ToString)))
                 Else
                     picUnable.Left = 0
                 End If
-                sTemp = PetchString(value, picUnable.Name, "Top", 0)
+                sTemp = FetchString(value, picUnable.Name, "Top", 0)
                 If sTemp <> "" Then
                     picUnable.Top = CInt(Val(Trim(sTemp.ToString)))
                 Else
                     picUnable.Top = 0
                 End If
-                sTemp = PetchString(value, picUnable.Name, "Width", 0)
+                sTemp = FetchString(value, picUnable.Name, "Width", 0)
                 If sTemp <> "" Then
                     picUnable.Width = CInt(Val(Trim(sTemp.ToString)))
                 Else
                     picUnable.Width = 1
                 End If
-                sTemp = PetchString(value, picUnable.Name, "Height", 0)
+                sTemp = FetchString(value, picUnable.Name, "Height", 0)
                 If sTemp <> "" Then
                     picUnable.Height = CInt(Val(Trim(sTemp.ToString)))
                 Else
@@ -212,7 +212,7 @@ Partial Public Class frmMain
                     picUnable.Height = 1
                     picUnable.Visible = False
                 End If
-                sTemp = PetchString(value, picUnable.Name, "BackColor", 0)
+                sTemp = FetchString(value, picUnable.Name, "BackColor", 0)
                 If sTemp <> "" Then
                     picUnable.BackColor = ColorTranslator.FromOle(CInt(Val(Trim(sTemp.ToString))))
                 Else
@@ -303,16 +303,14 @@ ErrorHandle:
         Dim CmdRet As Integer
         Dim loginOK As Boolean
         Dim count As Integer
-        Dim NVRMode As Boolean
-        Dim timeout As Integer
         Dim s() As String
         Dim ss As String
         Dim ni As Integer
         Dim s1 As String
-        Dim ss4 As String
-        Dim ss5 As String
+        Dim sName As String
+        Dim sLocation As String
         Dim cg As Integer
-        Dim cgg As Integer
+        Dim iEqual As Integer
         Dim Status As String
         Dim CamMacAddress As String
 
@@ -336,7 +334,7 @@ ErrorHandle:
                     m_sLoginID = ""
                     m_sLoginPWD = ""
                     SysInfo.LoginMode = 2
-                    frmLogin.m_sString1 = CamInfo(ID).RemoteHost
+                    frmLogin.m_sCameraHost = CamInfo(ID).RemoteHost
                     frmLogin.txtUserName.Text = ""
                     frmLogin.txtPwd.Text = ""
                     frmLogin.ShowDialog()
@@ -380,7 +378,7 @@ ErrorHandle:
                 m_sLoginID = ""
                 m_sLoginPWD = ""
                 SysInfo.LoginMode = 2
-                frmLogin.m_sString1 = CamInfo(ID).RemoteHost
+                frmLogin.m_sCameraHost = CamInfo(ID).RemoteHost
                 frmLogin.txtUserName.Text = ""
                 frmLogin.txtPwd.Text = ""
                 frmLogin.ShowDialog()
@@ -408,8 +406,6 @@ ErrorHandle:
             ' match.
             s = ss.Split(New Char() {Chr(13)})
             count = s.Length()
-            timeout = 0
-            NVRMode = False
             For ni = 0 To count - 1
                 s1 = s(ni)
                 s1 = s1.ToUpper()
@@ -417,28 +413,28 @@ ErrorHandle:
                 ' cut from the original line, so its case is kept. Any line containing the key
                 ' matches, and the last matching line wins.
                 If s1.Contains("SERVERNAME") = True Then
-                    cgg = s(ni).IndexOf("=")
-                    ' IndexOf is zero-based and Mid is one-based, so cgg + 2 starts right after
+                    iEqual = s(ni).IndexOf("=")
+                    ' IndexOf is zero-based and Mid is one-based, so iEqual + 2 starts right after
                     ' "=". For "ServerName=Cam1", IndexOf gives 10 and Mid(s, 12) gives "Cam1". A
                     ' leading line feed left by the split shifts both by one and gives the same
                     ' result.
-                    ss4 = Mid(s(ni), cgg + 2)
-                    CamInfo(ID).Name = TextEncode(ss4)
+                    sName = Mid(s(ni), iEqual + 2)
+                    CamInfo(ID).Name = TextEncode(sName)
                     lvCamList.Items(cg).SubItems(1).Text = CamInfo(ID).Name
                     lvAllCameraStatus.Items(cg).SubItems(1).Text = CamInfo(ID).Name
                 End If
                 If s1.Contains("SERVERLOCATION") = True Then
-                    cgg = s(ni).IndexOf("=")
-                    ss5 = Mid(s(ni), cgg + 2)
-                    CamInfo(ID).Location = TextEncode(ss5)
+                    iEqual = s(ni).IndexOf("=")
+                    sLocation = Mid(s(ni), iEqual + 2)
+                    CamInfo(ID).Location = TextEncode(sLocation)
                 End If
                 If OEM_MODEL <> HAWKING_OEM_MODEL Then
                     lvAllCameraStatus.Items(cg).SubItems(2).Text = CamInfo(ID).Location
                 End If
 
                 If s1.Contains("MACADDRESS") = True Then
-                    cgg = s(ni).IndexOf("=")
-                    CamMacAddress = Mid(s(ni), cgg + 2)
+                    iEqual = s(ni).IndexOf("=")
+                    CamMacAddress = Mid(s(ni), iEqual + 2)
                     CamInfo(ID).MacAddress = CamMacAddress
                 End If
             Next

@@ -87,7 +87,7 @@ Partial Public Class frmMain
     ''' Boolean fields start as False, so each of these flags is off until code sets it. Because
     ''' they are Public, other forms in the program can read and change them as well as frmMain.
     ''' </summary>
-    Public bPoint As Boolean
+    Public m_bListTimerOn As Boolean
     Public m_bCameraReset As Boolean
     Public m_bBypassButton As Boolean
     Public m_bClose As Boolean

@@ -5,7 +5,7 @@ Module modFunction
 
     '=============================================
     '-- Add information to string --
-    Public Function PetchString(ByVal sContent As String, ByVal sSection As String, ByVal sID As String, ByVal nType As Integer) As String
+    Public Function FetchString(ByVal sContent As String, ByVal sSection As String, ByVal sID As String, ByVal nType As Integer) As String
         ' Reads one value from settings text made of "[section]" lines followed by tab-indented
         ' ID=<type letter>"value" lines, which is the format PasteString writes. It returns ""
         ' when the section or ID is missing, the type letter differs, or the value never closes.
@@ -140,15 +140,15 @@ Module modFunction
             LastString = ""
         End If
 
-        PetchString = LastString
+        FetchString = LastString
 
     End Function
 
     '=============================================
     '-- Add information to string --
     Public Function PasteString(ByVal sID As String, ByVal nType As Integer, ByVal sContent As String) As String
-        ' Builds one settings line in the format PetchString reads; nType outside 0 to 2 returns
-        ' "". sContent must not hold a double quote, because PetchString ends the value at the
+        ' Builds one settings line in the format FetchString reads; nType outside 0 to 2 returns
+        ' "". sContent must not hold a double quote, because FetchString ends the value at the
         ' next quote.
         PasteString = ""
         Select Case nType

@@ -104,7 +104,7 @@ Public Class CameraListTests
             AddCameras(main, delta)
             Click(main.btnSave)
             Dim saved = File.ReadAllText(SysInfo.Profile)
-            Assert.Equal({"Bravo", "Charlie", "Delta"}, Enumerable.Range(0, 3).Select(Function(i) PetchString(saved, "Camera" & i.ToString(), "Name", 1)))
+            Assert.Equal({"Bravo", "Charlie", "Delta"}, Enumerable.Range(0, 3).Select(Function(i) FetchString(saved, "Camera" & i.ToString(), "Name", 1)))
         Finally
             StopMain()
             delta.Stop()

@@ -21,7 +21,7 @@ Public Class StartTests
     Public Sub ASettingsValueGoesOnOverLinesEndedEitherWay()
         For Each newLine In {vbCrLf, vbLf}
             Dim text = "[Message]" & newLine & vbTab & "Message0=s""First line" & newLine & "second line""" & newLine & vbTab & "Message1=s""x""" & newLine
-            Assert.Equal("First line" & vbCrLf & "second line", PetchString(text, "Message", "Message0", 1))
+            Assert.Equal("First line" & vbCrLf & "second line", FetchString(text, "Message", "Message0", 1))
         Next
     End Sub
 End Class
