@@ -454,7 +454,7 @@ Partial Public Class frmMain
 
             ' "/" always divides as Double, so an odd size is not truncated: 999 gives 499.5 MB =
             ' 523,763,712 bytes.
-            dFolderSize = CDbl(SysInfo.RecycleSize / 2) * 1024 ^ 2
+            dFolderSize = (SysInfo.RecycleSize / 2) * 1024 ^ 2
 
             If dFolderUsedSize >= dFolderSize Then
                 dCameraSize = 0

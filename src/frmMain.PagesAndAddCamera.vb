@@ -1,6 +1,7 @@
 Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
+Imports AxSEARCHDEVICELib
 Partial Public Class frmMain
 	Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,0 @@
-Imports AxACTIVESKINLib
-Imports AxSEARCHDEVICELib
-
-Partial Public Class frmMain
-    Inherits System.Windows.Forms.Form
-End Class
