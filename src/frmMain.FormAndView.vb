@@ -49,7 +49,7 @@ Partial Public Class frmMain
     Private Sub frmMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         PutViewHWnd()
         ' A scan that was on at the last close goes on; as in cmdSetting, it needs two cameras.
-        If SysInfo.ViewMode = 4 And SysInfo.CamCount < 2 Then SysInfo.ViewMode = 0
+        If SysInfo.ViewMode = 4 And SysInfo.CamCount < 2 Then SysInfo.ViewMode = VIEWMODE0
         ChangeViewMode(SysInfo.ViewMode)
         tmrScan.Enabled = (SysInfo.ViewMode = 4)
         RefreshViewSelectBtnStatus()
@@ -275,7 +275,7 @@ Partial Public Class frmMain
         End If
 
         For i = 0 To MAX_NUMBER_OF_CAMERAS - 1
-            If i = iCam And SysInfo.ViewMode <> 0 And SysInfo.ViewMode <> 4 Then
+            If i = iCam And SysInfo.ViewMode <> VIEWMODE0 And SysInfo.ViewMode <> 4 Then
                 szActive = "BgColor 255 -"
             Else
                 szActive = "BgColor 0 -"

@@ -709,7 +709,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-            SysInfo.ViewMode = 0
+            SysInfo.ViewMode = VIEWMODE0
 
             ' Scanning stops whenever single view is selected.
             tmrScan.Enabled = False

@@ -46,7 +46,7 @@ Partial Public Class frmMain
                     tmrScan.Enabled = True
                 Else
                     SysInfo.ScanMode = False
-                    SysInfo.ViewMode = 0
+                    SysInfo.ViewMode = VIEWMODE0
                     Call ChangeViewMode(SysInfo.ViewMode)
                     Call HandleActiveCamChange(SysInfo.ActiveCam, 0)
                 End If
@@ -428,7 +428,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        SysInfo.ViewMode = 1
+        SysInfo.ViewMode = VIEWMODE1
         ' Always stops the scan timer, even when the grid was already showing.
         tmrScan.Enabled = False
         Call ChangeViewMode(SysInfo.ViewMode)
@@ -478,7 +478,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        SysInfo.ViewMode = 2
+        SysInfo.ViewMode = VIEWMODE2
         tmrScan.Enabled = False
         Call ChangeViewMode(SysInfo.ViewMode)
         Call RefreshViewSelectBtnStatus()
@@ -527,7 +527,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        SysInfo.ViewMode = 3
+        SysInfo.ViewMode = VIEWMODE3
         tmrScan.Enabled = False
         Call ChangeViewMode(SysInfo.ViewMode)
         Call RefreshViewSelectBtnStatus()
@@ -644,7 +644,7 @@ Partial Public Class frmMain
                 VB.MsgBox(m_sMessage(13), vbExclamation, My.Application.Info.Title)
             End If
         Else
-            SysInfo.ViewMode = 0
+            SysInfo.ViewMode = VIEWMODE0
             tmrScan.Enabled = False
             Call ChangeViewMode(SysInfo.ViewMode)
         End If
