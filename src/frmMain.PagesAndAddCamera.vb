@@ -350,7 +350,7 @@ Partial Public Class frmMain
     ''' </summary>
     Function GetCameraMotionSensitivity(ByVal iCam As Integer) As Boolean
         Dim index As Integer
-        Dim m_lId, SenseCount As Integer
+        Dim lId, SenseCount As Integer
         Dim ScrollValue As String
         Dim i As Integer
 
@@ -360,30 +360,30 @@ Partial Public Class frmMain
         ' Contains checks and the text taken after "=" both tolerate.
         Dim SplitResults() As String = Results.Split(ControlChars.CrLf)
         Dim bound As Integer = SplitResults.Length
-        Dim m_Parse() As String
-        Dim m_String As String
+        Dim sParts() As String
+        Dim sLine As String
 
         SenseCount = 0
-        m_lId = 0
+        lId = 0
         For i = 0 To bound - 1
-            m_String = SplitResults(i)
-            m_String = m_String.ToUpper
+            sLine = SplitResults(i)
+            sLine = sLine.ToUpper
             ' Any line containing "ID" anywhere, in any case, changes the current window id. Later
             ' SENSITIVITY lines are filed under the last id seen, and a value that Val cannot read
             ' counts as 0.
-            If m_String.Contains("ID") Then
-                m_Parse = SplitResults(i).Split("=")
-                If (m_Parse.Length > 1) Then
-                    m_lId = Val(m_Parse(1))
+            If sLine.Contains("ID") Then
+                sParts = SplitResults(i).Split("=")
+                If (sParts.Length > 1) Then
+                    lId = Val(sParts(1))
                 End If
             End If
-            If m_String.Contains("SENSITIVITY") Then
+            If sLine.Contains("SENSITIVITY") Then
                 index = SplitResults(i).IndexOf("=")
                 ' IndexOf is zero-based but Mid is one-based, so +2 starts just past the "=". For
                 ' "Sensitivity=7", IndexOf gives 11 and Mid from 13 gives "7". With no "=",
                 ' IndexOf is -1 and the whole line is passed to Val.
                 ScrollValue = Mid(SplitResults(i), index + 2)
-                Select Case m_lId
+                Select Case lId
                     Case 0
                         CamInfo(iCam).Sensitivity0 = Val(ScrollValue)
                         Cam(iCam).MotionSensitivity0 = CamInfo(iCam).Sensitivity0
@@ -419,8 +419,8 @@ Partial Public Class frmMain
         Dim Parse() As String
         Dim bound As Integer
         Dim j As Integer
-        Dim m_String As String
-        Dim m_SplitString As String
+        Dim sLine As String
+        Dim sValue As String
         Dim iSlot As Integer
         Dim m_sTriggerOutInterval As Integer
 
@@ -528,45 +528,45 @@ Partial Public Class frmMain
                 CamInfo(i).Name = ""
                 CamInfo(i).Location = ""
                 For j = 0 To bound - 1
-                    m_String = SplitResults(j)
-                    m_String = m_String.ToUpper
-                    If m_String.Contains("MACADDRESS") Then
+                    sLine = SplitResults(j)
+                    sLine = sLine.ToUpper
+                    If sLine.Contains("MACADDRESS") Then
                         Parse = SplitResults(j).Split("=")
                         If (Parse.Length > 1) Then CamInfo(i).MacAddress = Parse(1)
                     End If
-                    If (m_String.Contains("SERVERNAME")) Then
+                    If (sLine.Contains("SERVERNAME")) Then
                         CurName = SplitResults(j).IndexOf("=")
-                        m_SplitString = Mid(SplitResults(j), CurName + 2)
-                        CamInfo(i).Name = TextEncode(m_SplitString)
+                        sValue = Mid(SplitResults(j), CurName + 2)
+                        CamInfo(i).Name = TextEncode(sValue)
                     End If
-                    If m_String.Contains("SERVERLOCATION") Then
+                    If sLine.Contains("SERVERLOCATION") Then
                         CurName = SplitResults(j).IndexOf("=")
-                        m_SplitString = Mid(SplitResults(j), CurName + 2)
-                        CamInfo(i).Location = TextEncode(m_SplitString)
+                        sValue = Mid(SplitResults(j), CurName + 2)
+                        CamInfo(i).Location = TextEncode(sValue)
                     End If
                     ' Each capability is turned off only when its key is followed by 0. Any other
                     ' value turns it on, and a key missing from the reply leaves the flag
                     ' unchanged.
-                    If (m_String.Contains("MPEG4=")) Then
-                        If (m_String.Contains("MPEG4=0")) Then
+                    If (sLine.Contains("MPEG4=")) Then
+                        If (sLine.Contains("MPEG4=0")) Then
                             CamInfo(i).SupportMPEG4 = False
                         Else
                             CamInfo(i).SupportMPEG4 = True
                         End If
                     End If
-                    If (m_String.Contains("MJPEG=")) Then
-                        If (m_String.Contains("MJPEG=0")) Then
+                    If (sLine.Contains("MJPEG=")) Then
+                        If (sLine.Contains("MJPEG=0")) Then
                             CamInfo(i).SupportMJPEG = False
                         Else
                             CamInfo(i).SupportMJPEG = True
                         End If
                     End If
-                    If (m_String.Contains("MICIN=")) Then
+                    If (sLine.Contains("MICIN=")) Then
                         ' The microphone is enabled only when Cam(0) reports an audio device.
                         ' Otherwise Audio is forced off and SupportListen keeps its previous
                         ' value.
                         If Cam(0).AudioDevice Then
-                            If (m_String.Contains("MICIN=0")) Then
+                            If (sLine.Contains("MICIN=0")) Then
                                 CamInfo(i).SupportListen = False
                                 CamInfo(i).Audio = False
                             Else
@@ -577,43 +577,43 @@ Partial Public Class frmMain
                             CamInfo(i).Audio = False
                         End If
                     End If
-                    If (m_String.Contains("AUDIOOUT=")) Then
-                        If (m_String.Contains("AUDIOOUT=0")) Then
+                    If (sLine.Contains("AUDIOOUT=")) Then
+                        If (sLine.Contains("AUDIOOUT=0")) Then
                             CamInfo(i).SupportTalk = False
                         Else
                             CamInfo(i).SupportTalk = True
                         End If
                     End If
-                    If (m_String.Contains("PT=")) Then
-                        If (m_String.Contains("PT=0")) Then
+                    If (sLine.Contains("PT=")) Then
+                        If (sLine.Contains("PT=0")) Then
                             CamInfo(i).SupportPT = False
                         Else
                             CamInfo(i).SupportPT = True
                         End If
                     End If
-                    If (m_String.Contains("MOTIONDETECT=")) Then
-                        If (m_String.Contains("MOTIONDETECT=0")) Then
+                    If (sLine.Contains("MOTIONDETECT=")) Then
+                        If (sLine.Contains("MOTIONDETECT=0")) Then
                             CamInfo(i).SupportMotion = False
                         Else
                             CamInfo(i).SupportMotion = True
                         End If
                     End If
-                    If (m_String.Contains("TRIGGEROUT=")) Then
-                        If (m_String.Contains("TRIGGEROUT=0")) Then
+                    If (sLine.Contains("TRIGGEROUT=")) Then
+                        If (sLine.Contains("TRIGGEROUT=0")) Then
                             CamInfo(i).SupportTriggerOut = False
                         Else
                             CamInfo(i).SupportTriggerOut = True
                         End If
                     End If
-                    If (m_String.Contains("TRIGGERIN=")) Then
-                        If (m_String.Contains("TRIGGERIN=0")) Then
+                    If (sLine.Contains("TRIGGERIN=")) Then
+                        If (sLine.Contains("TRIGGERIN=0")) Then
                             CamInfo(i).SupportTriggerIn = False
                         Else
                             CamInfo(i).SupportTriggerIn = True
                         End If
                     End If
-                    If (m_String.Contains("RS485=")) Then
-                        If (m_String.Contains("RS485=0")) Then
+                    If (sLine.Contains("RS485=")) Then
+                        If (sLine.Contains("RS485=0")) Then
                             CamInfo(i).SupportRS485 = False
                         Else
                             CamInfo(i).SupportRS485 = True
