@@ -30,7 +30,6 @@ Partial Public Class frmMain
         Dim intPos As Integer
         Dim strScheduleText As String
         Dim strTemp() As String
-        Dim iOldRecycleSize As Integer
 
         If My.Computer.FileSystem.DirectoryExists(lblRecordPath.Text) Then
             SysInfo.RecordPath = lblRecordPath.Text
@@ -68,9 +67,6 @@ Partial Public Class frmMain
             cboFileSize.SelectedIndex = 0
         End If
 
-        iOldRecycleSize = SysInfo.RecycleSize
-        SysInfo.RecycleSize = nudRecycleSize.Value
-
         strDirectory = SysInfo.RecordPath.Substring(SysInfo.RecordPath.Length - 1)
         If strDirectory <> "\" Then
             strDirectory = SysInfo.RecordPath & "\"
@@ -84,15 +80,15 @@ Partial Public Class frmMain
         End If
 
         ' The space check covers every camera at once, so it runs before any camera is changed. A
-        ' refused size puts the previous one back and skips WriteMainSettingFile.
+        ' refused size shows the kept one again and skips WriteMainSettingFile.
         If Not CheckTotalRecordSpace(SysInfo.CamCount, CInt(nudRecycleSize.Value)) Then
             MsgBox(m_sMessage(14), MsgBoxStyle.Exclamation)
-            SysInfo.RecycleSize = iOldRecycleSize
             nudRecycleSize.Value = SysInfo.RecycleSize
             nudRecycleSize.Select(0, nudRecycleSize.Value.ToString.Length)
             nudRecycleSize.Focus()
             Exit Sub
         End If
+        SysInfo.RecycleSize = nudRecycleSize.Value
 
         For CamNo = 0 To SysInfo.CamCount - 1
 
