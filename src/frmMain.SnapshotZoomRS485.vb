@@ -98,32 +98,27 @@ Partial Public Class frmMain
         End If
     End Sub
     ''' <summary>
-    ''' This is a Windows Forms timer, so the handler runs on the UI thread. The second repaint pass
-    ''' comes on the next tick, two seconds later, so the window never waits for it.
+    ''' This is a Windows Forms timer, so the handler runs on the UI thread. Each tick repaints once;
+    ''' the second repaint pass comes on the next tick, two seconds later, so the window never waits
+    ''' for it.
     ''' </summary>
     Private Sub tmrUIRefresh_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrUIRefresh.Tick
         Static bSecondPass As Boolean
-        If Not bSecondPass Then
-            panelLogo.Refresh()
-            panelControl.Refresh()
-            panellViewSelection.Refresh()
-            panelCamera.Refresh()
-            panelSystem.Refresh()
-            panelPT.Refresh()
-            bSecondPass = True
-            tmrUIRefresh.Interval = 2000
-            Exit Sub
-        End If
-        bSecondPass = False
-        tmrUIRefresh.Interval = 500
         panelLogo.Refresh()
         panelControl.Refresh()
         panellViewSelection.Refresh()
         panelCamera.Refresh()
         panelSystem.Refresh()
         panelPT.Refresh()
-        ' Disabling here makes each Enabled = True give exactly one double repaint.
-        tmrUIRefresh.Enabled = False
+        bSecondPass = Not bSecondPass
+        If bSecondPass Then
+            tmrUIRefresh.Interval = 2000
+        Else
+            tmrUIRefresh.Interval = 500
+            ' Disabling after the second pass makes each Enabled = True give exactly one double
+            ' repaint.
+            tmrUIRefresh.Enabled = False
+        End If
     End Sub
 
 #End Region
