@@ -140,12 +140,16 @@ Public Class RecordTests
                 End Sub)
             Assert.Equal({m_sMessage(6)}, messages)
             Assert.Equal(1, main.lvDatesSchedule.Items.Count)
-            main.lvDatesSchedule.Items(0).SubItems(2).Text = Date.Now.AddSeconds(3).ToString()
+            ' Apply blocks for a second and the timer's first check comes a second later, while
+            ' ToString drops the stop's fraction: the range must outlast that check.
+            main.lvDatesSchedule.Items(0).SubItems(2).Text = Date.Now.AddSeconds(6).ToString()
             Click(main.btnApplySchedule)
             Assert.True(Pump(3000, Function() CamInfo(0).IsScheduleRecord))
-            Assert.True(Pump(5000, Function() Not CamInfo(0).IsScheduleRecord))
+            Assert.True(Pump(8000, Function() Not CamInfo(0).IsScheduleRecord))
 
             main.tabSchedule.SelectedIndex = 1
+            ' The half-hour slot ticked below must still be the current one at the timer's check.
+            Pump(6000, Function() Date.Now.AddSeconds(5).Minute \ 30 = Date.Now.Minute \ 30)
             main.tabDaysSchedule.SelectedIndex = Date.Now.DayOfWeek
             main.lvDaysSchedule.Items(Date.Now.Hour * 2 + Date.Now.Minute \ 30).Checked = True
             Click(main.btnApplySchedule)
